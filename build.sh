@@ -1,0 +1,39 @@
+#!/usr/bin/env bash
+# Builds every part that is in the build; "./build.sh test" then runs all tests under Mono and Xvfb.
+set -eu
+cd "$(dirname "$0")"
+
+# The parts, examples and tests in the build, in build order.
+PROJECTS="
+002_CalveTec/src/CalveTec.csproj
+002_CalveTec/example/CalveTec.Example.csproj
+"
+TESTS="
+002_CalveTec/test/CalveTec.Tests.csproj
+"
+
+for p in $PROJECTS $TESTS; do
+  echo "== build $p"
+  dotnet build "$p" -nologo -v q -clp:NoSummary
+done
+
+[ "${1:-}" = test ] || exit 0
+
+export MONO_IOMAP=all
+runner="$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
+passed=0; failed=0; rc=0
+for t in $TESTS; do
+  name=$(basename "$t" .csproj); name=${name%.vbproj}
+  dll=$(find "$(dirname "$t")/bin/Debug/net48" -maxdepth 1 -name "$name.dll" | head -1)
+  echo "== test $dll"
+  out=$(mktemp)
+  xvfb-run -a mono "$runner" "$dll" -noshadow 2>&1 | tee "$out" || rc=1
+  line=$(grep -E 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+' "$out" | tail -1)
+  total=$(sed -E 's/.*Total: ([0-9]+).*/\1/' <<<"$line"); errs=$(sed -E 's/.*Errors: ([0-9]+).*/\1/' <<<"$line")
+  fail=$(sed -E 's/.*Failed: ([0-9]+).*/\1/' <<<"$line"); skip=$(sed -E 's/.*Skipped: ([0-9]+).*/\1/' <<<"$line")
+  [ -n "$line" ] || { rc=1; continue; }
+  passed=$((passed + total - fail - skip)); failed=$((failed + fail + errs))
+  rm -f "$out"
+done
+echo "$passed passed, $failed failed"
+[ $rc -eq 0 ] && [ $failed -eq 0 ]
