@@ -4,9 +4,6 @@ using System.Collections.Generic;
 using welsarel.delegation;
 using welsarel.utils;
 
-using nwelsarel.log;
-
-using flipstatpro.definition;
 using flipstatpro.model.entity;
 using flipstatpro.model.dal;
 

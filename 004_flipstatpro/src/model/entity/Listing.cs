@@ -2,7 +2,6 @@ using System;
 using System.Linq;
 using System.Text;
 using welsarel.model.entity;
-using welsarel.Model;
 using welsarel.utils;
 
 namespace flipstatpro.model.entity

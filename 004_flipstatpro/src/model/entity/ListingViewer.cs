@@ -1,6 +1,5 @@
 using welsarel.model.dal.viewer;
 using welsarel.model.entity;
-using welsarel.Model;
 using welsarel.utils;
 using flipstatpro.model.dal;
 using flipstatpro.model.entity;

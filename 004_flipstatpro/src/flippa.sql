@@ -1,0 +1,36 @@
+-- The listing database. flippa.db is this schema with no rows; remake it with
+--   rm -f flippa.db && sqlite3 flippa.db < flippa.sql
+-- Declared types give Listing.setValue the values it casts to: INT an int, BIGINT a long,
+-- DOUBLE a double, BOOLEAN a bool, TEXT a string.
+CREATE TABLE listing (
+    ID TEXT PRIMARY KEY,
+    CATEGORY_ID INT,
+    TITLE TEXT,
+    URL TEXT,
+    FLIPPA_URL TEXT,
+    PRICE DOUBLE,
+    BIN_PRICE DOUBLE,
+    IS_BUYNOW BOOLEAN,
+    SELLER TEXT,
+    SELLER_URL TEXT,
+    BIDS INT,
+    DATE_EST BIGINT,
+    DAY_OLD BIGINT,
+    DATE_SOLD BIGINT,
+    REVENUE DOUBLE,
+    PROFIT DOUBLE,
+    IS_PRODUCT_SALES BOOLEAN,
+    IS_ADVERTISING_SALES BOOLEAN,
+    IS_AFFILIATE_INCOME BOOLEAN,
+    PAGE_VIEW INT,
+    UNIQUE_VISITOR INT,
+    PAGE_RANK INT,
+    ALEXA_RANK INT,
+    SEMRUSH_RANK INT,
+    SEMRUSH_KEYWORDS INT,
+    GOOGLE_BACKLINK INT,
+    MAJESTIC_BACKLINK INT,
+    CONTENT_UNIQUE TEXT,
+    DESIGN_UNIQUE TEXT,
+    LAST_UPDATE_TIME BIGINT
+);
