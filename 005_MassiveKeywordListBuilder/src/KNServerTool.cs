@@ -5,7 +5,7 @@ using System.ComponentModel;
 using System.Windows.Forms;
 using System.Threading;
 using AxSHDocVw;
-using mshtml;
+using MSHTML;
 using System.Diagnostics;
 using System.Runtime.InteropServices;
 using MassiveKeywordListBuilder.Util;
@@ -434,7 +434,7 @@ namespace MassiveKeywordListBuilder
 			try {
 				// If the document is not HTML, doc is null. The resulting exception is caught and
 				// its message shown.
-				mshtml.IHTMLDocument2 doc = toolBROW.Document as mshtml.IHTMLDocument2;
+				MSHTML.IHTMLDocument2 doc = toolBROW.Document as MSHTML.IHTMLDocument2;
 				// Passing true shows the print dialog rather than printing at once.
 				doc.execCommand("Print", true, 0);
 			}
@@ -485,9 +485,9 @@ namespace MassiveKeywordListBuilder
 			if (loaderror == true) {
 				bool stillvisible = true;
 				if (toolBROW.Document != null) {
-					mshtml.IHTMLDocument2 doc = toolBROW.Document as mshtml.IHTMLDocument2;
-					if ((doc as mshtml.IHTMLDocument2).body != null) {
-						String htmlcontentstr = (doc as mshtml.IHTMLDocument2).body.innerHTML;
+					MSHTML.IHTMLDocument2 doc = toolBROW.Document as MSHTML.IHTMLDocument2;
+					if ((doc as MSHTML.IHTMLDocument2).body != null) {
+						String htmlcontentstr = (doc as MSHTML.IHTMLDocument2).body.innerHTML;
 						// A body without this text counts as real server content, so the message
 						// is hidden. With no document, no body, or this text present, the message
 						// stays visible.

@@ -216,7 +216,7 @@ namespace MassiveKeywordListBuilder
 		{
 				try
 				{
-					mshtml.IHTMLDocument2 doc=(mshtml.IHTMLDocument2)trendBROW.Document;
+					MSHTML.IHTMLDocument2 doc=(MSHTML.IHTMLDocument2)trendBROW.Document;
 					doc.execCommand("Print",true, 0);
 				}
 				catch {}
