@@ -11,7 +11,7 @@ namespace MassiveKeywordListBuilder {
 	using MassiveKeywordListBuilder.SearchEngines;
 	using MassiveKeywordListBuilder.Items;
 	using System.Web;
-	using mshtml; 
+	using MSHTML; 
 	using MassiveKeywordListBuilder.Comparers;
 
 	public class KNKWDensity:Form {
