@@ -7,11 +7,14 @@ cd "$(dirname "$0")"
 PROJECTS="
 002_CalveTec/src/CalveTec.csproj
 002_CalveTec/example/CalveTec.Example.csproj
+003_MSHTML/src/MSHTML.csproj
+003_MSHTML/example/MSHTML.Example.csproj
 006_yahoo/src/yahoo.csproj
 006_yahoo/example/yahoo.Example.csproj
 "
 TESTS="
 002_CalveTec/test/CalveTec.Tests.csproj
+003_MSHTML/test/MSHTML.Tests.csproj
 006_yahoo/test/yahoo.Tests.csproj
 "
 

@@ -374,8 +374,8 @@ namespace MSHTML
         /// handler is a no-op and each bool handler returns false.
         /// </summary>
         internal HTMLMarqueeElementEvents2_SinkHelper() {
-            // The cookie starts at zero here. This class only gives it this initial value; nothing
-            // shown reads it or changes it.
+            // The cookie starts at zero here; HTMLMarqueeElementEvents2_EventProvider sets it when it
+            // advises the sink and reads it to unadvise.
             m_dwCookie = 0;
             m_onstartDelegate = null;
             m_onfinishDelegate = null;

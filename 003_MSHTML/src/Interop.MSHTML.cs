@@ -30,10 +30,6 @@ namespace MSHTML
     [ComVisible(false)]
     public delegate void HTMLLabelEvents_oncellchangeEventHandler();
 
-    /// <summary>
-    /// The attribute order differs from its neighbours but has no effect; both attributes apply the
-    /// same way in any order.
-    /// </summary>
     [ComVisible(false)]
     public delegate bool HTMLLabelEvents_onclickEventHandler();
 

@@ -12,7 +12,7 @@ namespace MSHTML
     public delegate bool HTMLTextContainerEvents2_onselectstartEventHandler([In, MarshalAs(UnmanagedType.Interface)] IHTMLEventObj pEvtObj);
 
     /// <summary>
-    /// FDispatchable marks these signatures as calls made through IDispatch, so the parameter list
+    /// These handlers are called through IDispatch, so the parameter list
     /// and return type have to match the dispatch interface the page raises; changing either breaks
     /// binding to the event source.
     /// </summary>
