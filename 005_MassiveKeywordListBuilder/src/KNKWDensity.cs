@@ -8,7 +8,7 @@ namespace MassiveKeywordListBuilder {
 	using System.Windows.Forms;
 	using MassiveKeywordListBuilder.Util;
 	using MassiveKeywordListBuilder.Storages;
-	using MassiveKeywordListBuilder.SearchEngines;
+	using MassiveKeywordListBuilder.SEngines;
 	using MassiveKeywordListBuilder.Items;
 	using System.Web;
 	using MSHTML; 

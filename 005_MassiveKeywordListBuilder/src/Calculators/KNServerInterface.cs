@@ -46,7 +46,7 @@ namespace MassiveKeywordListBuilder.Calculators
         {
             try
             {
-                String characterData = UtilStore.Download_HTTPS_URL(mainURL + "get.php?affID=" + mainform.setupstorage.disid +
+                String characterData = UtilStore.Download_HTTPS_URL(mainURL + "get.php?affID=" + mainform.setupstorage.affid +
                     "&userid=" + mainform.setupstorage.userid + "&disid=" + mainform.setupstorage.disid + "&hdd=" + HttpUtility.UrlEncode(mainform.setupstorage.reghddnum) + "&programID=" + mainform.setupstorage.programID, mainform, true);
                 XmlDocument doc = new XmlDocument();
                 ASCIIEncoding encoding = new ASCIIEncoding();

@@ -151,7 +151,9 @@ namespace MassiveKeywordListBuilder.Storages {
 			UInt32 VolFlags = 0;
 			StringBuilder FSName = new StringBuilder(256);
 			strDriveLetter += @":\";
-			GetVolumeInformation(strDriveLetter, VolLabel, (UInt32)VolLabel.Capacity, ref serNum, ref maxCompLen, ref VolFlags, FSName, (UInt32)FSName.Capacity);
+			try {
+				GetVolumeInformation(strDriveLetter, VolLabel, (UInt32)VolLabel.Capacity, ref serNum, ref maxCompLen, ref VolFlags, FSName, (UInt32)FSName.Capacity);
+			} catch {}
 			return Convert.ToString(serNum);
 		}
 

@@ -88,14 +88,14 @@ namespace MassiveKeywordListBuilder.Util {
 		} 
 
 		/// <summary>
-		/// Directory of the executing module, ending with a backslash.
+		/// Directory of the executing module, ending with a directory separator.
 		/// </summary>
 		public string GetApplicationPath() {
 			Module[] am = System.Reflection.Assembly.GetExecutingAssembly().GetModules();
 			string path = Path.GetDirectoryName(am[0].FullyQualifiedName);
 			if(path != "") {
-				if(path[path.Length - 1] != '\\') {
-					path += '\\';
+				if(path[path.Length - 1] != Path.DirectorySeparatorChar) {
+					path += Path.DirectorySeparatorChar;
 				}
 			}
 			return path;

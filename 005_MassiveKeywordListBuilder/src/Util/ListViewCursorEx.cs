@@ -26,7 +26,7 @@ namespace MassiveKeywordListBuilder.Util {
 
 			switch(message.Msg) {
 				case WM_SETCURSOR:
-					SetCursor(this.Cursor.Handle);
+					Cursor.Current = this.Cursor;
 					break;
 				default:
 					base.WndProc(ref message);

@@ -1,0 +1,172 @@
+// Stand-in for Internet Explorer's ActiveX browser control (AxSHDocVw.AxWebBrowser), which cannot be
+// had here: it fetches each page with a plain WebClient (so http_proxy / https_proxy apply) and shows
+// the page's text instead of rendering it. Only the members the program uses are here.
+using System;
+using System.Collections;
+using System.ComponentModel;
+using System.Net;
+using System.Text.RegularExpressions;
+using System.Threading;
+using System.Windows.Forms;
+
+namespace AxSHDocVw {
+
+	public class DWebBrowserEvents2_NavigateErrorEvent {
+		public object pDisp;
+		public object uRL;
+		public object frame;
+		public object statusCode;
+		public bool cancel;
+
+		public DWebBrowserEvents2_NavigateErrorEvent(object pDisp, object uRL, object frame, object statusCode, bool cancel) {
+			this.pDisp = pDisp;
+			this.uRL = uRL;
+			this.frame = frame;
+			this.statusCode = statusCode;
+			this.cancel = cancel;
+		}
+	}
+
+	public delegate void DWebBrowserEvents2_NavigateErrorEventHandler(object sender, DWebBrowserEvents2_NavigateErrorEvent e);
+
+	public class AxWebBrowser : Control, ISupportInitialize {
+		public event DWebBrowserEvents2_NavigateErrorEventHandler NavigateError;
+		public event EventHandler DownloadBegin;
+		public event EventHandler DownloadComplete;
+
+		private TextBox textT = new TextBox();
+		private ArrayList history = new ArrayList();
+		private int historyIndex = -1;
+		// Each navigation takes a new number; a fetch that finishes after a newer one (or Stop) is dropped.
+		private int navigation = 0;
+		private object document = null;
+		private string locationURL = "";
+
+		public AxWebBrowser() {
+			textT.Multiline = true;
+			textT.ReadOnly = true;
+			textT.ScrollBars = ScrollBars.Both;
+			textT.Dock = DockStyle.Fill;
+			Controls.Add(textT);
+		}
+
+		public AxHost.State OcxState { get { return null; } set { } }
+
+		public object Document { get { return document; } }
+
+		public string LocationURL { get { return locationURL; } }
+
+		public void BeginInit() { }
+
+		public void EndInit() { }
+
+		public void Navigate2(ref object URL, ref object Flags, ref object TargetFrameName, ref object PostData, ref object Headers) {
+			string url = URL.ToString();
+			while(history.Count > historyIndex + 1) { history.RemoveAt(history.Count - 1); }
+			history.Add(url);
+			historyIndex = history.Count - 1;
+			Load(url);
+		}
+
+		public void Stop() {
+			Interlocked.Increment(ref navigation);
+		}
+
+		public void GoBack() {
+			if(historyIndex <= 0) { throw new InvalidOperationException("No earlier page."); }
+			historyIndex--;
+			Load((string)history[historyIndex]);
+		}
+
+		public void GoForward() {
+			if(historyIndex + 1 >= history.Count) { throw new InvalidOperationException("No later page."); }
+			historyIndex++;
+			Load((string)history[historyIndex]);
+		}
+
+		public void Refresh2(ref object Level) {
+			if(historyIndex >= 0) { Load((string)history[historyIndex]); }
+		}
+
+		private void Load(string url) {
+			int mine = Interlocked.Increment(ref navigation);
+			OnUI(delegate {
+				if(DownloadBegin != null) { DownloadBegin(this, EventArgs.Empty); }
+			});
+			Thread t = new Thread(delegate() {
+				string page = null;
+				object status = 200;
+				try {
+					WebClient client = new WebClient();
+					client.Headers.Add("User-Agent", "Mozilla/5.0 (compatible; MSIE 6.0; Windows NT 5.1)");
+					page = client.DownloadString(url);
+				} catch(WebException ex) {
+					if(ex.Response is HttpWebResponse) { status = (int)((HttpWebResponse)ex.Response).StatusCode; } else { status = (int)ex.Status; }
+				} catch(Exception ex) {
+					status = ex.Message;
+				}
+				if(mine != navigation) { return; }
+				OnUI(delegate {
+					if(mine != navigation) { return; }
+					locationURL = url;
+					if(page == null) {
+						document = null;
+						textT.Text = "The page " + url + " could not be loaded.";
+						if(NavigateError != null) { NavigateError(this, new DWebBrowserEvents2_NavigateErrorEvent(this, url, "", status, false)); }
+					} else {
+						document = new HTMLDocument(page);
+						textT.Text = PageText(page);
+					}
+					if(DownloadComplete != null) { DownloadComplete(this, EventArgs.Empty); }
+				});
+			});
+			t.IsBackground = true;
+			t.Start();
+		}
+
+		private void OnUI(MethodInvoker m) {
+			if(IsHandleCreated && InvokeRequired) { BeginInvoke(m); } else { m(); }
+		}
+
+		/// <summary>
+		/// The text a reader sees: scripts, styles and tags removed, entities decoded, blank runs joined.
+		/// </summary>
+		public static string PageText(string page) {
+			string text = Regex.Replace(page, @"<(script|style)[^>]*>.*?</\1\s*>", " ", RegexOptions.IgnoreCase | RegexOptions.Singleline);
+			text = Regex.Replace(text, @"<(br|p|div|tr|li|h\d|table)\b[^>]*>", "\r\n", RegexOptions.IgnoreCase);
+			text = Regex.Replace(text, "<[^>]*>", " ");
+			text = System.Web.HttpUtility.HtmlDecode(text);
+			text = Regex.Replace(text, @"[ \t]+", " ");
+			text = Regex.Replace(text, @"(\s*\r?\n\s*)+", "\r\n");
+			return text.Trim();
+		}
+	}
+
+	/// <summary>
+	/// The loaded page as the HTML library's document: body.innerHTML is the page's body (or the whole page).
+	/// </summary>
+	public class HTMLDocument : MSHTML.IHTMLDocument2 {
+		private HTMLBody bodyElement;
+
+		public HTMLDocument(string page) {
+			Match m = Regex.Match(page, @"<body[^>]*>(.*?)(</body>|$)", RegexOptions.IgnoreCase | RegexOptions.Singleline);
+			bodyElement = new HTMLBody(m.Success ? m.Groups[1].Value : page);
+		}
+
+		public MSHTML.IHTMLElement body { get { return bodyElement; } }
+
+		public bool execCommand(string cmdID, bool showUI, object value) {
+			return false;
+		}
+	}
+
+	public class HTMLBody : MSHTML.IHTMLElement {
+		private string html;
+
+		public HTMLBody(string html) {
+			this.html = html;
+		}
+
+		public string innerHTML { get { return html; } set { html = value; } }
+	}
+}
