@@ -4,8 +4,8 @@ Public Class AddDogDialog
     Dim PicFile As String = ""
     Public AddError As Boolean = False
     Dim ArrayCodes() 'Array used to store data
-    Private ImagePath As String = Application.StartupPath + "\images\"
-    Private IndexPath As String = Application.StartupPath + "\database\"
+    Private ImagePath As String = Application.StartupPath + "\images\".Replace("\"c, IO.Path.DirectorySeparatorChar)
+    Private IndexPath As String = Application.StartupPath + "\database\".Replace("\"c, IO.Path.DirectorySeparatorChar)
     Private IndexFile As String = IndexPath + "index.dat"  'Index Filename
     Private Sub AddDogDialog_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         NameTextBox.Text = ""

@@ -57,9 +57,9 @@ Partial Public Class MainForm
     ''' are needed here: a start folder of C:\App gives C:\App\database\ and a file name can be
     ''' appended directly.
     ''' </summary>
-    Dim DataPath As String = Application.StartupPath & "\database\"
-    Dim ImagePath As String = Application.StartupPath & "\images\"
-    Dim ConfigPath As String = Application.StartupPath & "\config\"
+    Dim DataPath As String = Application.StartupPath & "\database\".Replace("\"c, IO.Path.DirectorySeparatorChar)
+    Dim ImagePath As String = Application.StartupPath & "\images\".Replace("\"c, IO.Path.DirectorySeparatorChar)
+    Dim ConfigPath As String = Application.StartupPath & "\config\".Replace("\"c, IO.Path.DirectorySeparatorChar)
     ''' <summary>
     ''' This must stay below ConfigPath. Declared above it, ConfigPath would still be Nothing and
     ''' ConfigFile would be just "config.dat", resolved against the current directory instead of the
@@ -118,7 +118,7 @@ Partial Public Class MainForm
     ''' This is the same folder as DataPath but held apart, so changing one path does not move the
     ''' other.
     ''' </summary>
-    Dim IndexPath As String = Application.StartupPath & "\database\"
+    Dim IndexPath As String = Application.StartupPath & "\database\".Replace("\"c, IO.Path.DirectorySeparatorChar)
     ''' <summary>
     ''' This must stay below IndexPath for the same ordering reason as ConfigFile.
     ''' </summary>

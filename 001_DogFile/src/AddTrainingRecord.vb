@@ -1,0 +1,22 @@
+Public Class AddTrainingRecord
+
+    Private Sub AddTrainingRecord_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' The dialog is reused through its default instance, so each showing starts empty.
+        TrainAddDateTimePicker.Value = Date.Today
+        AddTrainSessionTextBox.Text = ""
+        AddTrainCommandsTextBox.Text = ""
+        AddTrainNotesTextBox.Text = ""
+        AddTrainSessionTextBox.Focus()
+    End Sub
+
+    Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.Close()
+    End Sub
+
+    Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
+        Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.Close()
+    End Sub
+
+End Class
