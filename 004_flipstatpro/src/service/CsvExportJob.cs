@@ -64,6 +64,7 @@ namespace flipstatpro.service
                 // Errors are reported to the log rather than rethrown, so the caller still
                 // receives the count of rows written before the failure.
                 _messageCallback("Error while exporting: " + e.Message);
+                return countLines;
             }
             finally
             {
@@ -71,6 +72,8 @@ namespace flipstatpro.service
                 if(sw != null)
                     sw.Close();
             }
+            // Reached only when every page was written and the file closed.
+            code = ResultCode.OK;
             return countLines;
         }
     }

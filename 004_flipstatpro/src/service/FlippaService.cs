@@ -414,7 +414,7 @@ namespace flipstatpro.service {
           // Price is set only when the cleaned text passes this pattern; otherwise the value from
           // JSON, if any, stays.
           if(Regex.Match(n_price_raw, "^\\d+(\\d+.\\d+)?$").Success) {
-            result.Price       = Convert.ToInt32(n_price_raw);
+            result.Price       = Convert.ToDouble(n_price_raw);
           }
 
           if(n_sold_date != null) {
@@ -433,7 +433,7 @@ namespace flipstatpro.service {
           if(result.IsBuyNow && n_bin_score != null) {
             string n_bin_raw = Regex.Replace(HtmlEntity.DeEntitize(n_bin_score.InnerText).Trim(), "[^\\d\\.]", "").Trim();
             if(Regex.Match(n_bin_raw, "^\\d+(\\d+.\\d+)?$").Success) {
-              result.BinPrice = Convert.ToInt32(n_bin_raw);
+              result.BinPrice = Convert.ToDouble(n_bin_raw);
             }
           }
 

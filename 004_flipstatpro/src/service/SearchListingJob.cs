@@ -6,6 +6,7 @@ namespace flipstatpro.service
     using fendenia.common;
     using System;
 	using System.Collections.Generic;
+	using System.Threading;
 
 	/// <summary>
 	/// Walks the search result pages and stores each listing that is new, or refreshes an existing
@@ -61,9 +62,26 @@ namespace flipstatpro.service
 					// Reports one progress event per listing, whichever result it gets.
 					this._progressCallback(Type, code, l);
 					_messageCallback(string.Format("\t{0}", code));
+					// A skipped listing made no request, so the next one follows at once.
+					if (code != ResultCode.SKIPPED)
+						waitDelay();
 				}
+				waitDelay();
 			}
 			return null;
+		}
+
+		/// <summary>
+		/// Waits the configured delay before the next request; stop pulses _syncObject and ends
+		/// the wait at once.
+		/// </summary>
+		private void waitDelay()
+		{
+			lock (_syncObject)
+			{
+				if (_isRunning)
+					Monitor.Wait(_syncObject, Configuration.instance.getDelay());
+			}
 		}
 
 		private ResultCode parseProduct(Listing listing)

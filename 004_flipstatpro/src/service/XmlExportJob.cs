@@ -154,6 +154,7 @@ namespace flipstatpro.service
                 // early. Control then passes to the finally block, which still saves the listings
                 // gathered so far, so a failure produces a partial file rather than none.
                 _messageCallback("Error while exporting: " + ex.Message);
+                return recordCount;
             }
             finally
             {
@@ -167,6 +168,7 @@ namespace flipstatpro.service
             // This counts only the listings appended to the document. After a mid-page failure it
             // equals the number of <listing> elements written, not the number of rows in the
             // database.
+            code = ResultCode.OK;
             return recordCount;
         }
     }

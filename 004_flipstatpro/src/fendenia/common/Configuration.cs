@@ -11,7 +11,7 @@ namespace fendenia.common
     /// </summary>
     public class Configuration
     {
-        private const string CONF_FILE = "\\configuration.ini";
+        private const string CONF_FILE = "configuration.ini";
 
         /// <summary>
         /// Built during type initialization, so a failure while reading the INI surfaces as a
@@ -45,7 +45,7 @@ namespace fendenia.common
         private Configuration()
         {
             _rnd = new Random();
-            _configFile = new INIFile(Application.StartupPath + CONF_FILE);
+            _configFile = new INIFile(System.IO.Path.Combine(Application.StartupPath, CONF_FILE));
 
             // Every key lives in the section named after this class, so renaming the class orphans
             // values already saved in the INI.

@@ -62,7 +62,7 @@ namespace flipstatpro.model.entity
             _btnPagingPage.DropDown.Items.Clear();
             _btnPagingPage.Text = String.Format("{0}/{1}", page, totalPage);
 
-            var previousOne = new ToolStripButton()
+            var previousOne = new ToolStripMenuItem()
             {
                 Text = "<<",
                 Tag = 1
@@ -72,7 +72,7 @@ namespace flipstatpro.model.entity
 
             for (int counter = min; counter <= max; counter++)
             {
-                var button = new ToolStripButton
+                var button = new ToolStripMenuItem
                 {
                     Text = counter.ToString(),
                     Tag = counter
@@ -81,7 +81,7 @@ namespace flipstatpro.model.entity
                 _btnPagingPage.DropDown.Items.Add(button);
             }
             {
-                var nextOne = new ToolStripButton()
+                var nextOne = new ToolStripMenuItem()
                 {
                     Text = ">>",
                     Tag = totalPage
