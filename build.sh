@@ -11,11 +11,13 @@ PROJECTS="
 003_MSHTML/example/MSHTML.Example.csproj
 006_yahoo/src/yahoo.csproj
 006_yahoo/example/yahoo.Example.csproj
+005_MassiveKeywordListBuilder/src/MassiveKeywordListBuilder.csproj
 "
 TESTS="
 002_CalveTec/test/CalveTec.Tests.csproj
 003_MSHTML/test/MSHTML.Tests.csproj
 006_yahoo/test/yahoo.Tests.csproj
+005_MassiveKeywordListBuilder/test/MassiveKeywordListBuilder.Tests.csproj
 "
 
 for p in $PROJECTS $TESTS; do

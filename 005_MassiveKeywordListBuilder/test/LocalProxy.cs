@@ -1,0 +1,60 @@
+using System;
+using System.Collections;
+using System.IO;
+using System.Net;
+using System.Net.Sockets;
+using System.Text;
+using System.Threading;
+
+namespace MassiveKeywordListBuilder.Tests {
+	/// <summary>
+	/// A plain HTTP proxy on 127.0.0.1 for the tests: it records each request (line and headers)
+	/// and answers with what the handler returns for the absolute URL.
+	/// </summary>
+	public class LocalProxy : IDisposable {
+		public ArrayList requests = ArrayList.Synchronized(new ArrayList());
+		public int Port;
+		private TcpListener listener;
+		private Func<string, string> handler;
+		private string extraHeaders;
+
+		public LocalProxy(Func<string, string> handler, string extraHeaders = "") {
+			this.handler = handler;
+			this.extraHeaders = extraHeaders;
+			listener = new TcpListener(IPAddress.Loopback, 0);
+			listener.Start();
+			Port = ((IPEndPoint)listener.LocalEndpoint).Port;
+			Thread t = new Thread(Serve);
+			t.IsBackground = true;
+			t.Start();
+		}
+
+		private void Serve() {
+			try {
+				while(true) {
+					using(TcpClient client = listener.AcceptTcpClient()) {
+						NetworkStream ns = client.GetStream();
+						StringBuilder head = new StringBuilder();
+						while(!head.ToString().EndsWith("\r\n\r\n")) {
+							int b = ns.ReadByte();
+							if(b < 0) { break; }
+							head.Append((char)b);
+						}
+						requests.Add(head.ToString());
+						string url = head.ToString().Split(' ')[1];
+						byte[] body = Encoding.UTF8.GetBytes(handler(url));
+						byte[] resp = Encoding.ASCII.GetBytes("HTTP/1.1 200 OK\r\nContent-Type: text/html; charset=utf-8\r\n" + extraHeaders +
+							"Content-Length: " + body.Length + "\r\nConnection: close\r\n\r\n");
+						ns.Write(resp, 0, resp.Length);
+						ns.Write(body, 0, body.Length);
+					}
+				}
+			} catch(Exception) {
+			}
+		}
+
+		public void Dispose() {
+			listener.Stop();
+		}
+	}
+}
