@@ -12,12 +12,14 @@ PROJECTS="
 006_yahoo/src/yahoo.csproj
 006_yahoo/example/yahoo.Example.csproj
 005_MassiveKeywordListBuilder/src/MassiveKeywordListBuilder.csproj
+004_flipstatpro/src/flipstatpro.csproj
 "
 TESTS="
 002_CalveTec/test/CalveTec.Tests.csproj
 003_MSHTML/test/MSHTML.Tests.csproj
 006_yahoo/test/yahoo.Tests.csproj
 005_MassiveKeywordListBuilder/test/MassiveKeywordListBuilder.Tests.csproj
+004_flipstatpro/test/flipstatpro.Tests.csproj
 "
 
 for p in $PROJECTS $TESTS; do
