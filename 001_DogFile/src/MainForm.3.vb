@@ -163,10 +163,18 @@ Partial Public Class MainForm
                 ' ImagePath stays.
                 Delete(DataPath & DogName & ".dat")
                 Delete(DataPath & DogName & "Notes.dat")
+                ' The VisibleChanged handlers save only while CurrentDog is not "", so clearing it
+                ' stops the selection change that RemoveAt raises, and a later panel switch, from
+                ' writing the deleted dog's file again.
+                CurrentDog = ""
                 ' RemoveAt uses the current selection, so DogName must be the selected item; with
                 ' none selected it throws into the Catch below after both data files are already
                 ' deleted.
+                ' Under Mono RemoveAt also raises SelectedIndexChanged (Windows does not), which would
+                ' load a dog with no name, so the handler is left out while the item goes.
+                RemoveHandler DogSelectComboBox.SelectedIndexChanged, AddressOf DogSelectComboBox_SelectedIndexChanged
                 DogSelectComboBox.Items.RemoveAt(DogSelectComboBox.SelectedIndex)
+                AddHandler DogSelectComboBox.SelectedIndexChanged, AddressOf DogSelectComboBox_SelectedIndexChanged
                 DogSelectComboBox.Text = "Select Dog"
                 DogNameDisplayLabel.Text = "None Selected"
                 ' Set the background Image from file
@@ -176,9 +184,6 @@ Partial Public Class MainForm
                 ' DeleteIndexEntry reports its own errors, so a failure there does not reach the
                 ' Catch below and the success message still shows.
                 DeleteIndexEntry(DogName)
-                ' The VisibleChanged handlers save only while CurrentDog is not "", so clearing it
-                ' stops a later panel switch from writing the deleted dog's file again.
-                CurrentDog = ""
                 MessageBox.Show(DogName.ToUpper & " Has Been Deleted From The Database", _
                                 "Dog Successfully Deleted", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Catch Ex As Exception
@@ -550,10 +555,10 @@ Partial Public Class MainForm
             ' OK is selected, proceed with processing
 
             ' get the data
-            If AddMedDialog.MedAddDateTimePicker.Text <> "" Then
+            If AddMedDialog.MedAddDateTimePicker.Value.ToShortDateString() <> "" Then
                 ' The sort key reads this text by position, so it must be a 10-character date laid
                 ' out dd?mm?yyyy.
-                NewDate = StripLineFeeds(AddMedDialog.MedAddDateTimePicker.Text)
+                NewDate = StripLineFeeds(AddMedDialog.MedAddDateTimePicker.Value.ToShortDateString())
             Else
                 ' Send energized blank if left empty
                 NewDate = "~"

@@ -473,8 +473,8 @@ Partial Public Class MainForm
         If AddTrainingRecord.ShowDialog = Windows.Forms.DialogResult.OK Then
 
             'Get the Input Data from the Add Training Records Form
-            If Not AddTrainingRecord.TrainAddDateTimePicker.Text = "" Then
-                TrainDate = StripLineFeeds(AddTrainingRecord.TrainAddDateTimePicker.Text)
+            If Not AddTrainingRecord.TrainAddDateTimePicker.Value.ToShortDateString() = "" Then
+                TrainDate = StripLineFeeds(AddTrainingRecord.TrainAddDateTimePicker.Value.ToShortDateString())
             Else
                 ' An empty field is stored as "~" so every record keeps four |-separated fields.
                 TrainDate = "~"

@@ -1890,16 +1890,16 @@ Partial Class MainForm
         '
         'CompanyLinkLabel
         '
+        Me.CompanyLinkLabel.AutoSize = True
         Me.CompanyLinkLabel.BackColor = System.Drawing.Color.Transparent
         Me.CompanyLinkLabel.Font = New System.Drawing.Font("Tahoma", 11.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.CompanyLinkLabel.LinkColor = System.Drawing.Color.FromArgb(CType(CType(128, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer))
-        Me.CompanyLinkLabel.Location = New System.Drawing.Point(150, 565)
+        Me.CompanyLinkLabel.Location = New System.Drawing.Point(330, 570)
         Me.CompanyLinkLabel.Name = "CompanyLinkLabel"
-        Me.CompanyLinkLabel.Size = New System.Drawing.Size(640, 22)
+        Me.CompanyLinkLabel.Size = New System.Drawing.Size(250, 18)
         Me.CompanyLinkLabel.TabIndex = 31
         Me.CompanyLinkLabel.TabStop = True
         Me.CompanyLinkLabel.Text = "Free Dog Leash Training Guide"
-        Me.CompanyLinkLabel.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'FooterLabel
         '
