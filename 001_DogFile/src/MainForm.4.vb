@@ -104,7 +104,7 @@ Partial Public Class MainForm
             'Get Start Up & PDF File Locations
             Dim StartupPath As String = Application.StartupPath
             ' A fixed name in the start-up folder, so each print overwrites the previous report.
-            Dim PDFFileName As String = StartupPath & "\DogMedicalReport.pdf"
+            Dim PDFFileName As String = StartupPath & "\DogMedicalReport.pdf".Replace("\"c, IO.Path.DirectorySeparatorChar)
 
             'Update the Medical Records Array & Write the Data File to Save the Changes
             UpdateMedicalRecords()

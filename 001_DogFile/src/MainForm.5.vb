@@ -197,7 +197,7 @@ Partial Public Class MainForm
                 UpdateTrainingRecords()
                 WriteDataFile(CurrentDog)
                 ' The report always goes to this one file name in the program folder.
-                ik = FilePath & "\DogTrainingReport.pdf"
+                ik = FilePath & "\DogTrainingReport.pdf".Replace("\"c, IO.Path.DirectorySeparatorChar)
                 .Title = "Doggie Details"
                 .ScaleMode = clsPDFCreator.pdfScaleMode.pdfCentimeter
                 .PaperSize = pdfPaperSize.pdfA4

@@ -15,7 +15,7 @@ Partial Public Class MainForm
         ' handler uses.
         UpdateDetailRecord()
         WriteDataFile(CurrentDog)
-        Dim fname As String = winDir & "\DogReport.pdf"
+        Dim fname As String = winDir & "\DogReport.pdf".Replace("\"c, IO.Path.DirectorySeparatorChar)
         With PDFDoc
             .Title = "Doggie Details"
             ' Units are centimetres on A4 portrait with no margin, so x runs 0 to 21 and y runs 0
