@@ -660,11 +660,26 @@ namespace MassiveKeywordListBuilder {
 			calcthrd.Start();
 		}
 
+		/// <summary>
+		/// An aborted calculation does not report its end and leaves the workers that wait for a
+		/// download running, so those are ended too and the window is reset after the progress
+		/// already posted.
+		/// </summary>
 		private void stopB_Click(object sender, System.EventArgs e) {
-			// An aborted calculation does not report its end, so the window is reset here.
-			if(calcthrd != null)
+			if(calcthrd != null) {
 				calcthrd.Abort();
-			ExitMassKWListThread("Stop");
+				calcthrd.Join(1000);
+			}
+			ArrayList workers = new ArrayList();
+			if(KNMassKWListCalculator.allThreads != null)
+				workers.AddRange(KNMassKWListCalculator.allThreads.Values);
+			if(KNMetaKWCalculator.allThreads != null)
+				workers.AddRange(KNMetaKWCalculator.allThreads.Values);
+			foreach(Thread worker in workers)
+				worker.Abort();
+			foreach(Thread worker in workers)
+				worker.Join(1000);
+			BeginInvoke(new ExitDelegate(ExitMassKWListThread), new object[] { "Stop" });
 		}
 
 		/// <summary>

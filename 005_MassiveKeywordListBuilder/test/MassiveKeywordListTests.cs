@@ -167,6 +167,32 @@ namespace MassiveKeywordListBuilder.Tests {
 		}
 
 		[Fact]
+		public void StopEndsTheWorkersAndTheListStaysAsItIs() {
+			KNMassiveKWList form = new KNMassiveKWList();
+			IntPtr handle = form.Handle;
+			using(LocalProxy proxy = new LocalProxy(url => { Thread.Sleep(100); return RelatedPage(url); })) {
+				form.setupstorage.proxyUse = true;
+				form.setupstorage.proxyServer = "127.0.0.1";
+				form.setupstorage.proxyPort = proxy.Port.ToString();
+				form.keywT.Text = "seo";
+				Call(form, "buildB_Click", null, EventArgs.Empty);
+				for(int i = 0; i < 100 && form.keywordLV.Items.Count < 4; i++) {
+					Application.DoEvents();
+					Thread.Sleep(50);
+				}
+				Call(form, "stopB_Click", null, EventArgs.Empty);
+				WaitForEnd(form);
+				int count = form.keywordLV.Items.Count;
+				for(int i = 0; i < 20; i++) {
+					Application.DoEvents();
+					Thread.Sleep(50);
+				}
+				Assert.Equal(count, form.keywordLV.Items.Count);
+				Assert.StartsWith("Stopped.", ((Label)Field(form, "statusL")).Text);
+			}
+		}
+
+		[Fact]
 		public void SearchHistoryListsEachKeywordOnceNewestFirst() {
 			KNMassiveKWList form = new KNMassiveKWList();
 			form.setupstorage.AddSearchKeyword("a");
