@@ -3,7 +3,8 @@
 # It answers plain proxied requests (absolute URL in the request line) and "CONNECT host:443" by doing
 # TLS itself with a certificate for that host, signed by a CA made at start-up. Each site is a module
 # in sites/ with HOSTS (host names) and handle(method, path, query, headers, body) -> (status, headers,
-# body); query is a dict of the first value of each parameter. Hosts no module serves answer 502.
+# body); query is a dict of the first value of each parameter, headers["Host"] the host name asked for.
+# Hosts no module serves answer 502.
 # Env: STUB_PORT (default 8888, 0 picks a free one), STUB_DIR (where ca.crt, the certificates and the
 # file "port" are written; a new temp dir when unset).
 import http.server, importlib, os, pkgutil, socketserver, ssl, subprocess, sys, tempfile, threading
@@ -17,7 +18,7 @@ import sites
 SITES = {}
 for m in pkgutil.iter_modules(sites.__path__):
     mod = importlib.import_module("sites." + m.name)
-    for h in mod.HOSTS:
+    for h in getattr(mod, "HOSTS", []):
         SITES[h] = mod.handle
 
 DIR = os.environ.get("STUB_DIR") or tempfile.mkdtemp(prefix="stubs-")
@@ -77,6 +78,13 @@ class Proxy(http.server.BaseHTTPRequestHandler):
         host = (self.tls_host or u.hostname or self.headers.get("Host", "")).split(":")[0].lower()
         n = int(self.headers.get("Content-Length") or 0)
         body = self.rfile.read(n) if n else b""
+        while "chunked" in self.headers.get("Transfer-Encoding", ""):
+            n = int(self.rfile.readline().split(b";")[0], 16)
+            body += self.rfile.read(n + 2)[:n]
+            if n == 0:
+                break
+        del self.headers["Host"]
+        self.headers["Host"] = host
         handler = SITES.get(host)
         if handler is None:
             return self.reply(502, {}, b"no stand-in for " + host.encode())
