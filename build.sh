@@ -37,7 +37,9 @@ for t in $TESTS; do
   dll=$(find "$(dirname "$t")/bin/Debug/net48" -maxdepth 1 -name "$name.dll" | head -1)
   echo "== test $dll"
   out=$(mktemp)
-  xvfb-run -a mono "$runner" "$dll" -noshadow 2>&1 | tee "$out" || rc=1
+  # 004's tests search the site stand-in, so they run behind its proxy.
+  wrap=""; [ "${t#004_}" = "$t" ] || wrap=stubs/with-stubs.sh
+  $wrap xvfb-run -a mono "$runner" "$dll" -noshadow 2>&1 | tee "$out" || rc=1
   line=$(grep -E 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+' "$out" | tail -1)
   total=$(sed -E 's/.*Total: ([0-9]+).*/\1/' <<<"$line"); errs=$(sed -E 's/.*Errors: ([0-9]+).*/\1/' <<<"$line")
   fail=$(sed -E 's/.*Failed: ([0-9]+).*/\1/' <<<"$line"); skip=$(sed -E 's/.*Skipped: ([0-9]+).*/\1/' <<<"$line")
