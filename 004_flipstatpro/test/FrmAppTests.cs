@@ -33,7 +33,7 @@ namespace flipstatpro.Tests
 
     public void Dispose()
     {
-      if (_app != null)
+      if (_app != null && !_app.IsDisposed)
         _app.Close();
       File.Delete(_file);
     }
@@ -143,20 +143,37 @@ namespace flipstatpro.Tests
       expectCounters(0, stored, 0);
     }
 
-    [Fact]
-    public void StopEndsTheDelayBetweenRequests()
+    /// <summary>
+    /// Starts a search that waits a minute between requests and returns once it has stored its
+    /// first listing.
+    /// </summary>
+    private void startSlowSearch()
     {
       Configuration.instance.MinDelay = 60000;
       Configuration.instance.MaxDelay = 60000;
       open();
       ListBox log = find<ListBox>(_app, "listBoxLog");
       find<Button>(_app, "buttonSearch").PerformClick();
-      // The first listing is stored, then the job waits a minute before the next request.
       waitFor(() => log.Items.Cast<string>().Any(l => l.EndsWith("\tOK")));
+    }
+
+    [Fact]
+    public void StopEndsTheDelayBetweenRequests()
+    {
+      startSlowSearch();
       DateTime stopped = DateTime.Now;
       Assert.Equal("SEARCH OK", runJob("buttonStop"));
       Assert.True(DateTime.Now - stopped < TimeSpan.FromSeconds(10));
       Assert.Equal(1, ListingDAO.instance.count(new welsarel.model.entity.EntityFilter(10)));
+    }
+
+    [Fact]
+    public void ClosingDuringASearchStopsItAndClosesOnceItHasEnded()
+    {
+      startSlowSearch();
+      _app.Close();
+      Assert.False(_app.IsDisposed);
+      waitFor(() => _app.IsDisposed, 10);
     }
 
     [Fact]

@@ -10,6 +10,7 @@ namespace flipstatpro.ui
     public partial class frmApp : BaseApp, IFilterHolder
     {
         private ListingViewer _viewer;
+        private bool _closing = false;
         private EntityFilter _filter = new EntityFilter(10);
 
         /// <summary>
@@ -99,8 +100,13 @@ namespace flipstatpro.ui
 
         void frmApp_FormClosing(object sender, FormClosingEventArgs e)
         {
-            if (j != null)
+            // A running job still reports its end to this window, so the window closes once it has.
+            if (buttonStop.Enabled)
+            {
+                _closing = true;
+                e.Cancel = true;
                 j.stop();
+            }
         }
         #endregion
 
@@ -127,7 +133,9 @@ namespace flipstatpro.ui
             // An export hands back the number of listings written; a search hands back nothing.
             toolStripStatusProgress.Text = data == null ? String.Format("{0} {1}", type, code) : String.Format("{0} {1}: {2} listings", type, code, data);
             MessageCallback(toolStripStatusProgress.Text);
-            if (type == FeatureType.SEARCH)
+            if (_closing)
+                BeginInvoke((MethodInvoker)Close);
+            else if (type == FeatureType.SEARCH)
                 _viewer.load(1);
         }
 
