@@ -13,6 +13,7 @@ PROJECTS="
 006_yahoo/example/yahoo.Example.csproj
 005_MassiveKeywordListBuilder/src/MassiveKeywordListBuilder.csproj
 004_flipstatpro/src/flipstatpro.csproj
+001_DogFile/src/DogFile.vbproj
 "
 TESTS="
 002_CalveTec/test/CalveTec.Tests.csproj
@@ -20,6 +21,7 @@ TESTS="
 006_yahoo/test/yahoo.Tests.csproj
 005_MassiveKeywordListBuilder/test/MassiveKeywordListBuilder.Tests.csproj
 004_flipstatpro/test/flipstatpro.Tests.csproj
+001_DogFile/test/DogFile.Tests.vbproj
 "
 
 for p in $PROJECTS $TESTS; do
