@@ -240,7 +240,7 @@ namespace flipstatpro.ui
             this.Controls.Add(this.panelTop);
             this.Name = "frmApp";
             this.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen;
-            this.Text = "Flip Stat Pro";
+            this.Text = "flipstatpro";
             this.panelTop.ResumeLayout(false);
             this.panelTop.PerformLayout();
             ((System.ComponentModel.ISupportInitialize)(this.dataGridViewListing)).EndInit();
