@@ -45,11 +45,11 @@ Public Class clsPDFCreator
     End Enum
 
     Public Property Title As String = ""
+    ' Centimetres, A4 and portrait are the only settings the reports use, and the ones written.
     Public Property ScaleMode As pdfScaleMode = pdfScaleMode.pdfCentimeter
     Public Property PaperSize As pdfPaperSize = pdfPaperSize.pdfA4
-    Public Property Margin As Double = 0
-    ' Portrait is the only orientation the reports use, so the paper sizes below are portrait.
     Public Property Orientation As pdfPageOrientation = pdfPageOrientation.pdfPortrait
+    Public Property Margin As Double = 0
     ' When set, page contents and images are written with the ASCII85Decode filter.
     Public Property EncodeASCII85 As Boolean = False
 
@@ -269,34 +269,11 @@ Public Class clsPDFCreator
                            " cm 0 0 " & Num(Width * Scale) & " " & Num(Height * Scale) & " re S Q" & vbLf)
     End Sub
 
-    ' Points per ScaleMode unit.
-    Private ReadOnly Property Scale As Double
-        Get
-            Select Case ScaleMode
-                Case Else   'pdfCentimeter
-                    Return 72 / 2.54
-            End Select
-        End Get
-    End Property
-
-    ' Page size in points.
-    Private ReadOnly Property PageWidth As Double
-        Get
-            Select Case PaperSize
-                Case Else   'pdfA4, 210 mm
-                    Return 595.28
-            End Select
-        End Get
-    End Property
-
-    Private ReadOnly Property PageHeight As Double
-        Get
-            Select Case PaperSize
-                Case Else   'pdfA4, 297 mm
-                    Return 841.89
-            End Select
-        End Get
-    End Property
+    ' Points per ScaleMode unit: centimetres, the only mode the reports use.
+    Private Const Scale As Double = 72 / 2.54
+    ' The A4 page (210 x 297 mm) in points, the only paper size the reports use.
+    Private Const PageWidth As Double = 595.28
+    Private Const PageHeight As Double = 841.89
 
     Private Function PosX(ByVal x As Double) As Double
         Return (x + Margin) * Scale
