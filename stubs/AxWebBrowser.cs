@@ -4,6 +4,8 @@
 using System;
 using System.Collections;
 using System.ComponentModel;
+using System.Drawing;
+using System.Drawing.Printing;
 using System.Net;
 using System.Text.RegularExpressions;
 using System.Threading;
@@ -147,16 +149,40 @@ namespace AxSHDocVw {
 	/// </summary>
 	public class HTMLDocument : MSHTML.IHTMLDocument2 {
 		private HTMLBody bodyElement;
+		private string page;
 
 		public HTMLDocument(string page) {
+			this.page = page;
 			Match m = Regex.Match(page, @"<body[^>]*>(.*?)(</body>|$)", RegexOptions.IgnoreCase | RegexOptions.Singleline);
 			bodyElement = new HTMLBody(m.Success ? m.Groups[1].Value : page);
 		}
 
 		public MSHTML.IHTMLElement body { get { return bodyElement; } }
 
+		/// <summary>
+		/// "Print" prints the page's text, after the print dialog when showUI is set; other commands are not known.
+		/// </summary>
 		public bool execCommand(string cmdID, bool showUI, object value) {
-			return false;
+			if(cmdID != "Print") { return false; }
+			string[] lines = AxWebBrowser.PageText(page).Split('\n');
+			int next = 0;
+			PrintDocument pd = new PrintDocument();
+			pd.PrintPage += delegate(object sender, PrintPageEventArgs e) {
+				Font font = new Font(FontFamily.GenericSansSerif, 10);
+				float y = e.MarginBounds.Top;
+				while(next < lines.Length && y + font.GetHeight(e.Graphics) <= e.MarginBounds.Bottom) {
+					e.Graphics.DrawString(lines[next++].TrimEnd('\r'), font, Brushes.Black, e.MarginBounds.Left, y);
+					y += font.GetHeight(e.Graphics);
+				}
+				e.HasMorePages = next < lines.Length;
+			};
+			if(showUI) {
+				PrintDialog dlg = new PrintDialog();
+				dlg.Document = pd;
+				if(dlg.ShowDialog() != DialogResult.OK) { return false; }
+			}
+			pd.Print();
+			return true;
 		}
 	}
 

@@ -75,6 +75,7 @@ namespace MassiveKeywordListBuilder {
 
 		private ListViewColumnSorter lvwColumnSorter;
 		private Thread calcthrd = null;
+		private Hashtable listedKW = new Hashtable();
 
 		/// <summary>
 		/// The SEO tools of the context menu, by title and KNServerTool number.
@@ -562,7 +563,8 @@ namespace MassiveKeywordListBuilder {
 			if(setupstorage.reglicense == "") {
 				regform.ShowDialog(this);
 				if(setupstorage.reglicense == "") {
-					Close();
+					// Closed once the window is made; closing inside Load breaks Mono's menu set-up.
+					BeginInvoke(new MethodInvoker(Close));
 					return;
 				}
 			}
@@ -621,6 +623,7 @@ namespace MassiveKeywordListBuilder {
 			new KNSerializator().IniSerialize(setupstorage, setupstorage.filename);
 
 			keywordLV.Items.Clear();
+			listedKW.Clear();
 			statusL.Text = "Please wait... building the keyword list ...";
 			KNMassKWListCalculator calc = new KNMassKWListCalculator(this, keyword);
 			StartCalculation(new ThreadStart(calc.Calculate));
@@ -698,8 +701,9 @@ namespace MassiveKeywordListBuilder {
 		}
 
 		/// <summary>
-		/// Adds newly found keywords that are not excluded, up to the maximum; count is the number
-		/// the calculator has found so far.
+		/// Adds newly found keywords that are not excluded or listed yet, up to the maximum; count is
+		/// the number the calculator has found so far. The meta keyword pass keeps its own found
+		/// words, so the same word can come from both passes.
 		/// </summary>
 		public void RecalculateMassKWListCalculatedProgress(ArrayList items, int count, bool finished) {
 			if(InvokeRequired) {
@@ -710,7 +714,8 @@ namespace MassiveKeywordListBuilder {
 			foreach(KNMassKWItem item in items) {
 				if(keywordLV.Items.Count >= maxkeywordsCN.Value)
 					break;
-				if(!IsExcluded(item.keyword)) {
+				if(!IsExcluded(item.keyword) && listedKW[item.keyword] == null) {
+					listedKW[item.keyword] = item.keyword;
 					ListViewItem newitem = new ListViewItem(item.keyword);
 					newitem.SubItems.Add(item.parent_keyword);
 					newitem.SubItems.Add("not run");
@@ -720,7 +725,9 @@ namespace MassiveKeywordListBuilder {
 				}
 			}
 			keywordLV.EndUpdate();
-			statusL.Text = (finished ? "Done. " : "Please wait... ") + count + " keywords found, " + keywordLV.Items.Count + " in the list.";
+			// Workers still waiting for a download when the run ends may report after it.
+			if(calcthrd != null)
+				statusL.Text = (finished ? "Done. " : "Please wait... ") + count + " keywords found, " + keywordLV.Items.Count + " in the list.";
 		}
 
 		/// <summary>

@@ -206,7 +206,7 @@ namespace MassiveKeywordListBuilder.Tests {
 		}
 
 		[Fact]
-		public void ExcludeListIsKeptAndFiltersNewKeywordsWithTheStopWords() {
+		public void ExcludeListIsKeptAndFiltersNewKeywordsWithTheStopWordsAndRepeats() {
 			KNMassiveKWList form = new KNMassiveKWList();
 			Assert.NotNull(form.exlstorage.defexclList["the"]);
 			form.exlstorage.exclList.Add("cheap seo", "cheap seo");
@@ -223,6 +223,7 @@ namespace MassiveKeywordListBuilder.Tests {
 				item.parent_keyword = "x";
 				items.Add(item);
 			}
+			again.RecalculateMassKWListCalculatedProgress(items, 3, false);
 			again.RecalculateMassKWListCalculatedProgress(items, 3, false);
 			Assert.Equal(new[] { "the", "seo" }, again.keywordLV.Items.Cast<ListViewItem>().Select(x => x.Text).ToArray());
 
