@@ -37,6 +37,7 @@ namespace AxSHDocVw {
 		public event EventHandler DownloadComplete;
 
 		private TextBox textT = new TextBox();
+		private PictureBox pictureP = new PictureBox();
 		private ArrayList history = new ArrayList();
 		private int historyIndex = -1;
 		// Each navigation takes a new number; a fetch that finishes after a newer one (or Stop) is dropped.
@@ -49,7 +50,10 @@ namespace AxSHDocVw {
 			textT.ReadOnly = true;
 			textT.ScrollBars = ScrollBars.Both;
 			textT.Dock = DockStyle.Fill;
+			pictureP.Dock = DockStyle.Fill;
+			pictureP.Visible = false;
 			Controls.Add(textT);
+			Controls.Add(pictureP);
 		}
 
 		public AxHost.State OcxState { get { return null; } set { } }
@@ -97,11 +101,20 @@ namespace AxSHDocVw {
 			});
 			Thread t = new Thread(delegate() {
 				string page = null;
+				System.Drawing.Image picture = null;
 				object status = 200;
 				try {
 					WebClient client = new WebClient();
 					client.Headers.Add("User-Agent", "Mozilla/5.0 (compatible; MSIE 6.0; Windows NT 5.1)");
-					page = client.DownloadString(url);
+					byte[] data = client.DownloadData(url);
+					string type = client.ResponseHeaders == null ? null : client.ResponseHeaders["Content-Type"];
+					// A picture (such as a graph) is shown as it is; anything else as the text of a page.
+					if(type != null && type.StartsWith("image/")) {
+						picture = System.Drawing.Image.FromStream(new System.IO.MemoryStream(data));
+						page = "<html><body><img src=\"" + url + "\"></body></html>";
+					} else {
+						page = client.Encoding.GetString(data);
+					}
 				} catch(WebException ex) {
 					if(ex.Response is HttpWebResponse) { status = (int)((HttpWebResponse)ex.Response).StatusCode; } else { status = (int)ex.Status; }
 				} catch(Exception ex) {
@@ -119,6 +132,9 @@ namespace AxSHDocVw {
 						document = new HTMLDocument(page);
 						textT.Text = PageText(page);
 					}
+					pictureP.Image = picture;
+					pictureP.Visible = picture != null;
+					textT.Visible = picture == null;
 					if(DownloadComplete != null) { DownloadComplete(this, EventArgs.Empty); }
 				});
 			});
