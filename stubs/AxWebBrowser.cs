@@ -56,7 +56,9 @@ namespace AxSHDocVw {
 			Controls.Add(pictureP);
 		}
 
-		public AxHost.State OcxState { get { return null; } set { } }
+		private AxHost.State ocxState = null;
+
+		public AxHost.State OcxState { get { return ocxState; } set { ocxState = value; } }
 
 		public object Document { get { return document; } }
 

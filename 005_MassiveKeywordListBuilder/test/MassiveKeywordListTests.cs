@@ -280,6 +280,34 @@ namespace MassiveKeywordListBuilder.Tests {
 		}
 
 		[Fact]
+		public void AnUnregisteredStartOpensTheRegistrationAndEndsWhenItIsClosedUnregistered() {
+			KNMassiveKWList form = new KNMassiveKWList();
+			IntPtr handle = form.Handle;
+			form.serverinterface.mainURL = "http://localhost:1/";
+			bool shown = false;
+			System.Windows.Forms.Timer timer = new System.Windows.Forms.Timer();
+			timer.Interval = 100;
+			timer.Tick += delegate {
+				foreach(Form open in Application.OpenForms.Cast<Form>().ToArray()) {
+					if(open is RegistrationForm) {
+						shown = true;
+						open.Close();
+					}
+				}
+			};
+			timer.Start();
+			Call(form, "KNMassiveKWList_Load", form, EventArgs.Empty);
+			timer.Stop();
+			for(int i = 0; i < 20 && !form.IsDisposed; i++) {
+				Application.DoEvents();
+				Thread.Sleep(50);
+			}
+			Assert.True(shown);
+			Assert.True(form.IsDisposed);
+			Assert.Equal("", form.setupstorage.reglicense);
+		}
+
+		[Fact]
 		public void StartShowsTheNoticeAndTheDistributorAndAsksForTheAffiliateId() {
 			KNMassiveKWList form = new KNMassiveKWList();
 			form.setupstorage.reglicense = "L-1";
