@@ -32,16 +32,18 @@ done
 [ "${1:-}" = test ] || exit 0
 
 export MONO_IOMAP=all
-runner="$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
+runner="$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')xunit.runner.console/2.9.3/tools/net48"
 passed=0; failed=0; rc=0
 for t in $TESTS; do
   name=$(basename "$t" .csproj); name=${name%.vbproj}
   dll=$(find "$(dirname "$t")/bin/Debug/net48" -maxdepth 1 -name "$name.dll" | head -1)
   echo "== test $dll"
+  # The runner runs from the test's own folder, so the programs' Application.StartupPath is that folder.
+  cp "$runner"/xunit.* "$(dirname "$dll")/"
   out=$(mktemp)
   # 004's tests search the site stand-in, so they run behind its proxy.
   wrap=""; [ "${t#004_}" = "$t" ] || wrap=stubs/with-stubs.sh
-  $wrap xvfb-run -a mono "$runner" "$dll" -noshadow 2>&1 | tee "$out" || rc=1
+  $wrap xvfb-run -a mono "$(dirname "$dll")/xunit.console.exe" "$dll" -noshadow 2>&1 | tee "$out" || rc=1
   line=$(grep -E 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+' "$out" | tail -1)
   total=$(sed -E 's/.*Total: ([0-9]+).*/\1/' <<<"$line"); errs=$(sed -E 's/.*Errors: ([0-9]+).*/\1/' <<<"$line")
   fail=$(sed -E 's/.*Failed: ([0-9]+).*/\1/' <<<"$line"); skip=$(sed -E 's/.*Skipped: ([0-9]+).*/\1/' <<<"$line")
