@@ -117,18 +117,6 @@ namespace MassiveKeywordListBuilder.Tests {
 			Assert.Equal("", UtilStore.DownloadURL("http://www.example.com/a", form, true));
 		}
 
-		/// <summary>
-		/// A page in the related searches' formats of all three engines, naming "q tools" and
-		/// "q tips" for the query q.
-		/// </summary>
-		static string RelatedPage(string url) {
-			Uri uri = new Uri(url);
-			string q = HttpUtility.ParseQueryString(uri.Query)[uri.Host == "search.lycos.com" ? "query" : "q"];
-			return "<table><tr><td class=\"p5_0\"><a href=\"/r\">" + q + " tools</a></td><td class=\"p5_0\"><a href=\"/r\">" + q + " tips</a></td></tr></table>"
-				+ "<div class=\"rslts_zoomitm\"><a href=\"/r\">" + q + " tools</a></div><div class=\"rslts_zoomitm\"><a href=\"/r\">" + q + " tips</a></div>"
-				+ "<h2>Narrow Your Search</h2><ul><li>" + q + " tools</li><li>" + q + " tips</li></ul>";
-		}
-
 		static void WaitForEnd(KNMassiveKWList form) {
 			Button buildB = (Button)Field(form, "buildB");
 			for(int i = 0; i < 600 && !buildB.Enabled; i++) {
@@ -139,56 +127,104 @@ namespace MassiveKeywordListBuilder.Tests {
 			Assert.True(buildB.Enabled);
 		}
 
+		/// <summary>
+		/// Runs job while a timer closes each message box it shows (Mono's message box form keeps
+		/// its text in msgbox_text); gives their texts.
+		/// </summary>
+		static ArrayList Dialogs(Action job) {
+			ArrayList texts = new ArrayList();
+			System.Windows.Forms.Timer timer = new System.Windows.Forms.Timer();
+			timer.Interval = 100;
+			timer.Tick += delegate {
+				foreach(Form open in Application.OpenForms.Cast<Form>().ToArray()) {
+					FieldInfo text = open.GetType().GetField("msgbox_text", BindingFlags.NonPublic | BindingFlags.Instance);
+					if(text != null) {
+						texts.Add(text.GetValue(open));
+						open.Close();
+					}
+				}
+			};
+			timer.Start();
+			try {
+				job();
+			} finally {
+				timer.Stop();
+			}
+			return texts;
+		}
+
+		static string[] Words(ListView list) {
+			return list.Items.Cast<ListViewItem>().Select(x => x.Text).ToArray();
+		}
+
 		[Fact]
-		public void BuildListGrowsTheSeedUpToTheMaximumWithoutExcludedWordsAndKeepsTheSearch() {
+		public void BuildListFromTwoSeedsWithAndWithoutThreadsAndWithMetaKeywords() {
 			KNMassiveKWList form = new KNMassiveKWList();
 			IntPtr handle = form.Handle;
-			using(LocalProxy proxy = new LocalProxy(RelatedPage)) {
-				form.setupstorage.proxyUse = true;
-				form.setupstorage.proxyServer = "127.0.0.1";
-				form.setupstorage.proxyPort = proxy.Port.ToString();
-				form.exlstorage.exclList.Add("seo tips", "seo tips");
-				form.keywT.Text = "SEO";
-				form.maxkeywordsCN.Value = 10;
-				Call(form, "buildB_Click", null, EventArgs.Empty);
-				WaitForEnd(form);
-			}
-			// The calculator counts the seed and excluded words towards the maximum, the list shows
-			// at most the maximum.
+			form.exlstorage.exclList.Add("cold brew", "cold brew");
+			// Meta keywords of the top result pages first, of at most two words.
+			form.usemetaCB.Checked = true;
+			form.maxmetkwlenCN.Value = 2;
+			form.keywT.Text = "coffee";
+			form.maxkeywordsCN.Value = 10;
+			Call(form, "buildB_Click", null, EventArgs.Empty);
+			WaitForEnd(form);
+			string[] words = Words(form.keywordLV);
+			Assert.Equal(10, words.Length);
+			// Only the site's meta keywords lead from "coffee" to these.
+			Assert.Contains("espresso machine", words);
+			Assert.Contains("french press", words);
+			Assert.DoesNotContain("cold brew", words);
+			Assert.StartsWith("Done. 10 keywords", ((Label)Field(form, "statusL")).Text);
+
+			// Without threads or meta keywords; the calculator counts the seed and excluded words
+			// towards the maximum, the list shows at most the maximum.
+			form.usethreads = 0;
+			form.usemetaCB.Checked = false;
+			form.keywT.Text = "garden";
+			Call(form, "buildB_Click", null, EventArgs.Empty);
+			WaitForEnd(form);
 			Assert.InRange(form.keywordLV.Items.Count, 8, 10);
-			string[] words = form.keywordLV.Items.Cast<ListViewItem>().Select(x => x.Text).ToArray();
-			Assert.Contains("seo tools", words);
-			Assert.DoesNotContain("seo tips", words);
-			Assert.All(form.keywordLV.Items.Cast<ListViewItem>(), x => Assert.StartsWith(x.SubItems[1].Text + " ", x.Text));
+			Assert.Contains("vegetable garden", Words(form.keywordLV));
+			Assert.DoesNotContain("coffee beans", Words(form.keywordLV));
+			Assert.Equal("garden", form.keywordLV.Items[0].SubItems[1].Text);
 			Assert.Equal("not run", form.keywordLV.Items[0].SubItems[2].Text);
 
 			KNMassiveKWList again = new KNMassiveKWList();
-			Assert.Equal(new object[] { "SEO" }, again.keywT.Items.Cast<object>().ToArray());
+			Assert.Equal(new object[] { "garden", "coffee" }, again.keywT.Items.Cast<object>().ToArray());
 		}
 
 		[Fact]
 		public void StopEndsTheWorkersAndTheListStaysAsItIs() {
 			KNMassiveKWList form = new KNMassiveKWList();
 			IntPtr handle = form.Handle;
-			using(LocalProxy proxy = new LocalProxy(url => { Thread.Sleep(100); return RelatedPage(url); })) {
-				form.setupstorage.proxyUse = true;
-				form.setupstorage.proxyServer = "127.0.0.1";
-				form.setupstorage.proxyPort = proxy.Port.ToString();
-				form.keywT.Text = "seo";
-				Call(form, "buildB_Click", null, EventArgs.Empty);
-				for(int i = 0; i < 100 && form.keywordLV.Items.Count < 4; i++) {
-					Application.DoEvents();
-					Thread.Sleep(50);
-				}
-				Call(form, "stopB_Click", null, EventArgs.Empty);
-				WaitForEnd(form);
-				int count = form.keywordLV.Items.Count;
-				for(int i = 0; i < 20; i++) {
-					Application.DoEvents();
-					Thread.Sleep(50);
-				}
-				Assert.Equal(count, form.keywordLV.Items.Count);
-				Assert.StartsWith("Stopped.", ((Label)Field(form, "statusL")).Text);
+			form.keywT.Text = "chess";
+			Call(form, "buildB_Click", null, EventArgs.Empty);
+			for(int i = 0; i < 100 && form.keywordLV.Items.Count < 4; i++) {
+				Application.DoEvents();
+				Thread.Sleep(20);
+			}
+			Call(form, "stopB_Click", null, EventArgs.Empty);
+			WaitForEnd(form);
+			int count = form.keywordLV.Items.Count;
+			for(int i = 0; i < 20; i++) {
+				Application.DoEvents();
+				Thread.Sleep(50);
+			}
+			Assert.Equal(count, form.keywordLV.Items.Count);
+			Assert.InRange(count, 4, 499);
+			Assert.StartsWith("Stopped.", ((Label)Field(form, "statusL")).Text);
+		}
+
+		[Fact]
+		public void RelatedSearchesEndAtRelatedNames() {
+			ArrayList ask = new ArrayList();
+			new SEngines.KEAskComSearch(null).RelatedKeywords("coffee", ask);
+			ArrayList lycos = new ArrayList();
+			new SEngines.KELycosSearch(null).RelatedKeywords("coffee", lycos);
+			foreach(ArrayList found in new[] { ask, lycos }) {
+				Assert.Contains("coffee beans", found.Cast<string>());
+				Assert.DoesNotContain("bean box coffee club", found.Cast<string>());
 			}
 		}
 
@@ -249,23 +285,91 @@ namespace MassiveKeywordListBuilder.Tests {
 		}
 
 		[Fact]
-		public void StatisticsFillTheRowsFoundAndMarkTheOthers() {
+		public void StatisticsSignInWithTheSharedAccountAndFillTheRows() {
 			KNMassiveKWList form = new KNMassiveKWList();
-			ArrayList items = new ArrayList();
-			foreach(string w in new[] { "seo", "rare" }) {
-				ListViewStatItem statitem = new ListViewStatItem();
-				statitem.keyword = w;
-				statitem.item = form.keywordLV.Items.Add(new ListViewItem(new[] { w, "", "not run", "not run", "not run" }));
-				items.Add(statitem);
+			IntPtr handle = form.Handle;
+			form.adwordsfirstuse = true;
+			foreach(string w in new[] { "coffee beans", "zzyzx" }) {
+				form.keywordLV.Items.Add(new ListViewItem(new[] { w, "coffee", "not run", "not run", "not run" }));
 			}
-			KNExpertAnalysisItem info = new KNExpertAnalysisItem();
-			info.searchVol = 1200;
-			info.clicks = 35;
-			info.cpc = 1.5;
-			form.ea_adwordsinfo["seo"] = info;
-			form.RecalculateMassKWStatsCalculatedProgress(items, 2, 2);
-			Assert.Equal(new[] { "seo", "", "1,200", "35", "1.50" }, form.keywordLV.Items[0].SubItems.Cast<ListViewItem.ListViewSubItem>().Select(x => x.Text).ToArray());
-			Assert.Equal("n/a", form.keywordLV.Items[1].SubItems[2].Text);
+			Call(form, "statsB_Click", null, EventArgs.Empty);
+			WaitForEnd(form);
+			Assert.Equal("shared-adwords@example.com", form.setupstorage.free_adw_login);
+			Assert.Equal("1", form.setupstorage.free_adw_id);
+			foreach(ListViewItem row in form.keywordLV.Items) {
+				KNExpertAnalysisItem info = (KNExpertAnalysisItem)form.ea_adwordsinfo[row.Text];
+				Assert.Equal(info.searchVol.ToString("###,###,##0"), row.SubItems[2].Text);
+				Assert.Equal(info.cpc.ToString("##0.00"), row.SubItems[4].Text);
+			}
+			// A word of the topics has three times the volume scale of an unknown one.
+			Assert.InRange(((KNExpertAnalysisItem)form.ea_adwordsinfo["coffee beans"]).searchVol, 3, 180);
+		}
+
+		[Fact]
+		public void EstimatorRowsGiveVolumeFromTheBarAndAveragesOfTheRanges() {
+			KNMassiveKWList form = new KNMassiveKWList();
+			form.setupstorage.adw_login = "tester@example.com";
+			form.setupstorage.adw_pwd = "standin-secret";
+			new Calculators.KNExpertAnalysisCalculator(form).AdwordsInfoSearch("garden\ncold brew");
+			Assert.Equal("", form.setupstorage.free_adw_id);
+			string page = UtilStore.Download_HTTPS_URL("https://adwords.google.com/select/main?cmd=TrafficEstimatorSandbox&keywords=garden%0acold+brew&language=en", form, true);
+			System.Text.RegularExpressions.MatchCollection rows = System.Text.RegularExpressions.Regex.Matches(page,
+				@"<td class=""kw"">([^<]+)</td>.*?width:(\d+)px.*?\$([\d.]+) - \$([\d.]+)</td>.*?<td class=""clicks"">(\d+) - (\d+)<");
+			Assert.Equal(2, rows.Count);
+			foreach(System.Text.RegularExpressions.Match row in rows) {
+				KNExpertAnalysisItem item = (KNExpertAnalysisItem)form.ea_adwordsinfo[row.Groups[1].Value];
+				Assert.Equal(int.Parse(row.Groups[2].Value) / 8, item.searchVol);
+				Assert.Equal((double.Parse(row.Groups[3].Value) + double.Parse(row.Groups[4].Value)) / 2, item.cpc, 6);
+				Assert.Equal((int.Parse(row.Groups[5].Value) + int.Parse(row.Groups[6].Value)) / 2, item.clicks);
+				Assert.Equal("lang_en", item.lang);
+			}
+			Assert.Equal(2, form.ea_adwordsinfo.Count);
+		}
+
+		[Fact]
+		public void SetupTestsTheAdWordsAccountAndAppliesOnlyATestedOne() {
+			KNMassiveKWList form = new KNMassiveKWList();
+			KNSetupForm setup = new KNSetupForm(form);
+			((TextBox)Field(setup, "adw_loginT")).Text = "tester@example.com";
+			((TextBox)Field(setup, "adw_pwdT")).Text = "wrong";
+			ArrayList shown = Dialogs(() => Call(setup, "testAdwAcntB_Click", null, EventArgs.Empty));
+			Assert.False(setup.adw_test);
+			shown.AddRange(Dialogs(() => Call(setup, "applyB_Click", null, EventArgs.Empty)));
+			Assert.Equal("", form.setupstorage.adw_login);
+			((TextBox)Field(setup, "adw_pwdT")).Text = "standin-secret";
+			shown.AddRange(Dialogs(() => Call(setup, "testAdwAcntB_Click", null, EventArgs.Empty)));
+			Assert.True(setup.adw_test);
+			Call(setup, "applyB_Click", null, EventArgs.Empty);
+			Assert.Equal("standin-secret", new KNMassiveKWList().setupstorage.adw_pwd);
+			Assert.Equal(3, shown.Count);
+			Assert.Contains("is not correct", (string)shown[0]);
+			Assert.Contains("is correct", (string)shown[2]);
+		}
+
+		[Fact]
+		public void DensityOfAPageFiltersByWordsAndExcludesAWordForLater() {
+			KNMassiveKWList form = new KNMassiveKWList();
+			KNKWDensity density = new KNKWDensity(form, "");
+			density.Show();
+			((TextBox)Field(density, "urlT")).Text = "www.beanbox.club/coffee-beans.html";
+			ArrayList shown = Dialogs(() => density.DensityThread());
+			Assert.Equal(new object[] { "Done" }, shown.ToArray());
+			string[] words = Words(density.keywLV);
+			Assert.Contains("coffee beans", words);
+			Assert.Contains("coffee", words);
+			int[] totals = density.keywLV.Items.Cast<ListViewItem>().Select(x => int.Parse(x.SubItems[1].Text)).ToArray();
+			Assert.Equal(totals.OrderByDescending(x => x), totals);
+			Assert.True(totals.All(x => x >= 2));
+			ListViewItem top = density.keywLV.Items.Cast<ListViewItem>().First(x => x.Text == "coffee beans");
+			Assert.NotEqual("0", top.SubItems[4].Text);
+
+			density.maxwordsS.SelectedIndex = 1;
+			Assert.All(Words(density.keywLV), x => Assert.Contains(" ", x));
+			density.GetType().GetField("contentMenuStr", BindingFlags.NonPublic | BindingFlags.Instance).SetValue(density, "coffee beans");
+			Call(density, "menuItem1_Click", null, EventArgs.Empty);
+			Assert.DoesNotContain("coffee beans", Words(density.keywLV));
+			density.Close();
+			Assert.NotNull(new KNMassiveKWList().exlstorage.exclList["coffee beans"]);
 		}
 
 		[Fact]
@@ -280,18 +384,26 @@ namespace MassiveKeywordListBuilder.Tests {
 		}
 
 		[Fact]
-		public void AnUnregisteredStartOpensTheRegistrationAndEndsWhenItIsClosedUnregistered() {
+		public void AnUnregisteredStartOpensTheRegistrationWhichTheServerRefusesAndEndsWhenItIsClosed() {
 			KNMassiveKWList form = new KNMassiveKWList();
 			IntPtr handle = form.Handle;
-			form.serverinterface.mainURL = "http://localhost:1/";
-			bool shown = false;
+			int step = 0;
+			ArrayList shown = new ArrayList();
 			System.Windows.Forms.Timer timer = new System.Windows.Forms.Timer();
 			timer.Interval = 100;
 			timer.Tick += delegate {
 				foreach(Form open in Application.OpenForms.Cast<Form>().ToArray()) {
-					if(open is RegistrationForm) {
-						shown = true;
-						open.Close();
+					RegistrationForm reg = open as RegistrationForm;
+					if(reg != null && step == 0) {
+						step = 1;
+						((TextBox)Field(reg, "nameT")).Text = "Local Tester";
+						reg.emailT.Text = reg.confirmEmailT.Text = "tester@example.com";
+						reg.licenseT.Text = "MKL-0001";
+						((CheckBox)Field(reg, "checkBox1")).Checked = true;
+						shown.AddRange(Dialogs(() => Call(reg, "regB_Click", null, EventArgs.Empty)));
+						step = 2;
+					} else if(reg != null && step == 2) {
+						reg.Close();
 					}
 				}
 			};
@@ -302,37 +414,30 @@ namespace MassiveKeywordListBuilder.Tests {
 				Application.DoEvents();
 				Thread.Sleep(50);
 			}
-			Assert.True(shown);
+			Assert.Equal(2, step);
+			Assert.Single(shown);
+			Assert.StartsWith("License Info is not valid", (string)shown[0]);
 			Assert.True(form.IsDisposed);
 			Assert.Equal("", form.setupstorage.reglicense);
+			Assert.False(File.Exists(AppPath + "mkl_settings.ini"));
 		}
 
 		[Fact]
-		public void StartShowsTheNoticeAndTheDistributorAndAsksForTheAffiliateId() {
+		public void ARegisteredStartShowsTheNoticeAndKeepsTheLicenceTheServerRefuses() {
+			KNSetupStorage settings = new KNSetupStorage();
+			settings.reglicense = "MKL-0001";
+			settings.affid = "77";
+			new KNSerializator().IniSerialize(settings, settings.filename);
 			KNMassiveKWList form = new KNMassiveKWList();
-			form.setupstorage.reglicense = "L-1";
-			form.setupstorage.affid = "77";
-			form.setupstorage.disid = "5";
-			form.serverinterface.mainURL = "http://vendor.example/";
-			string notice = "<?xml version=\"1.0\"?><messages><message><link>" + B64("http://vendor.example/news") + "</link><hyptitle>" + B64("Read more")
-				+ "</hyptitle><title>" + B64("News") + "</title><content1>" + B64("Line one") + "</content1><content2></content2><content3></content3>"
-				+ "<image></image><type>" + B64("0") + "</type></message></messages>";
-			IWebProxy system = WebRequest.DefaultWebProxy;
-			using(LocalProxy proxy = new LocalProxy(url => url.Contains("get.php") ? notice : "ok|12|77|1.0|x|http://dist.example|Dist [palka} Inc|0")) {
-				WebRequest.DefaultWebProxy = new WebProxy("127.0.0.1", proxy.Port);
-				try {
-					Call(form, "KNMassiveKWList_Load", form, EventArgs.Empty);
-				} finally {
-					WebRequest.DefaultWebProxy = system;
-				}
-				Assert.Contains("get.php?affID=77&", (string)proxy.requests[0]);
-			}
-			Assert.Equal("News", form.messageTitle.Text);
-			Assert.Equal("Line one", form.messageText.Text);
-			Assert.Equal("Read more", form.messageURL.Text);
-			Assert.Equal("http://dist.example", form.distributorLink.Text);
-			Assert.Equal("Dist | Inc", form.distributorT.Text);
-			Assert.Equal("12", form.setupstorage.userid);
+			Call(form, "KNMassiveKWList_Load", form, EventArgs.Empty);
+			Application.DoEvents();
+			Assert.False(form.IsDisposed);
+			Assert.Equal("Notice for program 1", form.messageTitle.Text);
+			Assert.Equal("This notice comes from the local stand-in server.\n\nUser 0", form.messageText.Text);
+			Assert.Equal("Read the news", form.messageURL.Text);
+			Assert.EndsWith("index.php?p=news&affID=77", form.serverinterface.messageLink);
+			Assert.Equal("MKL-0001", form.setupstorage.reglicense);
+			Assert.Equal("0", form.setupstorage.userid);
 		}
 	}
 }
