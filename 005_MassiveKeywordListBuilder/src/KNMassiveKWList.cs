@@ -681,7 +681,8 @@ namespace MassiveKeywordListBuilder {
 			foreach(Thread worker in workers)
 				worker.Abort();
 			foreach(Thread worker in workers)
-				worker.Join(1000);
+				if(worker.IsAlive)
+					worker.Join(1000);
 			BeginInvoke(new ExitDelegate(ExitMassKWListThread), new object[] { "Stop" });
 		}
 

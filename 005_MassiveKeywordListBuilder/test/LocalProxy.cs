@@ -15,6 +15,7 @@ namespace MassiveKeywordListBuilder.Tests {
 		public ArrayList requests = ArrayList.Synchronized(new ArrayList());
 		public int Port;
 		private TcpListener listener;
+		private ArrayList clients = ArrayList.Synchronized(new ArrayList());
 		private Func<string, string> handler;
 		private string extraHeaders;
 
@@ -32,29 +33,45 @@ namespace MassiveKeywordListBuilder.Tests {
 		private void Serve() {
 			try {
 				while(true) {
-					using(TcpClient client = listener.AcceptTcpClient()) {
-						NetworkStream ns = client.GetStream();
-						StringBuilder head = new StringBuilder();
-						while(!head.ToString().EndsWith("\r\n\r\n")) {
-							int b = ns.ReadByte();
-							if(b < 0) { break; }
-							head.Append((char)b);
-						}
-						requests.Add(head.ToString());
-						string url = head.ToString().Split(' ')[1];
-						byte[] body = Encoding.UTF8.GetBytes(handler(url));
-						byte[] resp = Encoding.ASCII.GetBytes("HTTP/1.1 200 OK\r\nContent-Type: text/html; charset=utf-8\r\n" + extraHeaders +
-							"Content-Length: " + body.Length + "\r\nConnection: close\r\n\r\n");
-						ns.Write(resp, 0, resp.Length);
-						ns.Write(body, 0, body.Length);
-					}
+					TcpClient client = listener.AcceptTcpClient();
+					clients.Add(client);
+					Thread t = new Thread(delegate() { Answer(client); });
+					t.IsBackground = true;
+					t.Start();
 				}
 			} catch(Exception) {
 			}
 		}
 
+		// Answers each request of a connection until the client closes it (HttpWebRequest may send the next
+		// request on the same connection).
+		private void Answer(TcpClient client) {
+			try {
+				NetworkStream ns = client.GetStream();
+				while(true) {
+					StringBuilder head = new StringBuilder();
+					while(!head.ToString().EndsWith("\r\n\r\n")) {
+						int b = ns.ReadByte();
+						if(b < 0) { return; }
+						head.Append((char)b);
+					}
+					requests.Add(head.ToString());
+					string url = head.ToString().Split(' ')[1];
+					byte[] body = Encoding.UTF8.GetBytes(handler(url));
+					byte[] resp = Encoding.ASCII.GetBytes("HTTP/1.1 200 OK\r\nContent-Type: text/html; charset=utf-8\r\n" + extraHeaders +
+						"Content-Length: " + body.Length + "\r\n\r\n");
+					ns.Write(resp, 0, resp.Length);
+					ns.Write(body, 0, body.Length);
+				}
+			} catch(Exception) {
+			} finally {
+				client.Close();
+			}
+		}
+
 		public void Dispose() {
 			listener.Stop();
+			foreach(TcpClient client in clients.ToArray()) { client.Close(); }
 		}
 	}
 }

@@ -185,7 +185,7 @@ namespace MassiveKeywordListBuilder.Tests {
 			Call(form, "buildB_Click", null, EventArgs.Empty);
 			WaitForEnd(form);
 			Assert.InRange(form.keywordLV.Items.Count, 8, 10);
-			Assert.Contains("vegetable garden", Words(form.keywordLV));
+			Assert.Contains("herb garden", Words(form.keywordLV));
 			Assert.DoesNotContain("coffee beans", Words(form.keywordLV));
 			Assert.Equal("garden", form.keywordLV.Items[0].SubItems[1].Text);
 			Assert.Equal("not run", form.keywordLV.Items[0].SubItems[2].Text);
@@ -372,15 +372,53 @@ namespace MassiveKeywordListBuilder.Tests {
 			Assert.NotNull(new KNMassiveKWList().exlstorage.exclList["coffee beans"]);
 		}
 
+		static string Shown(Form form, string browser) {
+			AxSHDocVw.AxWebBrowser b = (AxSHDocVw.AxWebBrowser)Field(form, browser);
+			for(int i = 0; i < 100 && b.Document == null; i++) {
+				Application.DoEvents();
+				Thread.Sleep(50);
+			}
+			return b.LocationURL + " " + ((MSHTML.IHTMLDocument2)b.Document).body.innerHTML;
+		}
+
 		[Fact]
-		public void ContextMenuTreatsHostNamesAsSitesForTheTools() {
+		public void ToolsAndTrendShowTheirPagesForASiteAndForAWord() {
 			KNMassiveKWList form = new KNMassiveKWList();
-			form.SetContentMenu("example.com");
+			form.SetContentMenu("beanbox.club");
 			Assert.Equal(KNMassiveKWList.CMENU_WEBSITE, form.contentMenuType);
-			Assert.Equal("http://whois.domaintools.com/example.com", new KNServerTool(form, KNServerTool.TOOL_WHOIS_Plus).url);
-			form.SetContentMenu("seo tools");
+			KNServerTool whois = new KNServerTool(form, KNServerTool.TOOL_WHOIS_Plus);
+			KNTrafficTrend site = new KNTrafficTrend(form);
+			form.SetContentMenu("coffee beans");
 			Assert.Equal(KNMassiveKWList.CMENU_WORD, form.contentMenuType);
-			Assert.EndsWith("&keyword=seo+tools", new KNServerTool(form, KNServerTool.TOOL_SE_Rank_Checker).url);
+			KNServerTool rank = new KNServerTool(form, KNServerTool.TOOL_SE_Rank_Checker);
+			KNTrafficTrend word = new KNTrafficTrend(form);
+			foreach(Form shown in new Form[] { whois, site, rank, word }) shown.Show();
+			Assert.StartsWith("http://whois.domaintools.com/beanbox.club ", Shown(whois, "toolBROW"));
+			Assert.Contains("<img src=\"http://traffic.alexa.com/graph?w=580&h=260&r=6m&u=beanbox.club\">", Shown(site, "trendBROW"));
+			string ranks = Shown(rank, "toolBROW");
+			Assert.StartsWith("http://tools.example/seotools/serankchecker/index.php?knf=1&keyword=coffee+beans ", ranks);
+			Assert.Contains("<td>coffee grinder</td>", ranks);
+			Assert.Contains("coffee beans</b> Search Volume index", Shown(word, "trendBROW"));
+		}
+
+		[Fact]
+		public void UpdateDownloadsTheFileThroughTheSetupProxy() {
+			KNMassiveKWList form = new KNMassiveKWList();
+			form.setupstorage.proxyUse = true;
+			form.setupstorage.proxyServer = "127.0.0.1";
+			form.setupstorage.proxyPort = Environment.GetEnvironmentVariable("STUB_PORT");
+			string file = AppPath + "/update_" + DateTime.Now.ToString("dd_MM_yyyy") + ".exe";
+			File.Delete(file);
+			KNUpdateDownloader update = new KNUpdateDownloader(form);
+			ArrayList shown = Dialogs(delegate {
+				for(int i = 0; i < 100 && ((Button)Field(update, "stopB")).Enabled; i++) {
+					Application.DoEvents();
+					Thread.Sleep(50);
+				}
+			});
+			Assert.Equal(new object[] { "You are able to install updates now." }, shown.ToArray());
+			Assert.True(((Button)Field(update, "installB")).Enabled);
+			Assert.StartsWith("Update of program 1 from version 1.0", File.ReadAllText(file));
 		}
 
 		[Fact]

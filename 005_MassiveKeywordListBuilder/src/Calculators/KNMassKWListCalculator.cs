@@ -66,7 +66,7 @@ namespace MassiveKeywordListBuilder.Calculators
 						maxIndex++;
 						if(nextThread!=null)
 						{
-							allThreads.Add(nextThread.GetHashCode(),nextThread);
+							allThreads[nextThread.GetHashCode()]=nextThread;
 						}
 						// Spawning waits while the worker count reaches three times maxThreads. It
 						// also waits while the queue is nearly drained but workers may still add
@@ -127,6 +127,8 @@ namespace MassiveKeywordListBuilder.Calculators
 				return null;
 			}
 			Thread newthread = new Thread (new ThreadStart (MassKWListThread));
+			// Registered before it starts, so a Stop that aborts this run between the two finds it too.
+			allThreads[newthread.GetHashCode()]=newthread;
 			newthread.Start();
 			threadscount ++;
 			return newthread;
