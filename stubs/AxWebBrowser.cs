@@ -144,8 +144,28 @@ namespace AxSHDocVw {
 			t.Start();
 		}
 
+		// What is to run on the control's thread before it has a window: a page fetched that fast would
+		// otherwise be shown from the fetching thread.
+		private ArrayList pending = new ArrayList();
+		private bool created = false;
+
+		protected override void OnHandleCreated(EventArgs e) {
+			base.OnHandleCreated(e);
+			MethodInvoker[] waiting;
+			lock(pending) {
+				created = true;
+				waiting = (MethodInvoker[])pending.ToArray(typeof(MethodInvoker));
+				pending.Clear();
+			}
+			foreach(MethodInvoker m in waiting) { BeginInvoke(m); }
+		}
+
 		private void OnUI(MethodInvoker m) {
-			if(IsHandleCreated && InvokeRequired) { BeginInvoke(m); } else { m(); }
+			lock(pending) {
+				if(!created) { pending.Add(m); return; }
+			}
+			if(!IsHandleCreated) { return; }
+			if(InvokeRequired) { BeginInvoke(m); } else { m(); }
 		}
 
 		/// <summary>
