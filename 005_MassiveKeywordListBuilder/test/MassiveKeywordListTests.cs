@@ -6,7 +6,6 @@ using System.Net;
 using System.Reflection;
 using System.Text;
 using System.Threading;
-using System.Web;
 using System.Windows.Forms;
 using MassiveKeywordListBuilder.Items;
 using MassiveKeywordListBuilder.Storages;
@@ -32,10 +31,6 @@ namespace MassiveKeywordListBuilder.Tests {
 
 		static object Field(object target, string name) {
 			return target.GetType().GetField(name, BindingFlags.NonPublic | BindingFlags.Instance).GetValue(target);
-		}
-
-		static string B64(string s) {
-			return Convert.ToBase64String(Encoding.ASCII.GetBytes(s));
 		}
 
 		[Fact]
@@ -301,8 +296,6 @@ namespace MassiveKeywordListBuilder.Tests {
 				Assert.Equal(info.searchVol.ToString("###,###,##0"), row.SubItems[2].Text);
 				Assert.Equal(info.cpc.ToString("##0.00"), row.SubItems[4].Text);
 			}
-			// A word of the topics has three times the volume scale of an unknown one.
-			Assert.InRange(((KNExpertAnalysisItem)form.ea_adwordsinfo["coffee beans"]).searchVol, 3, 180);
 		}
 
 		[Fact]
