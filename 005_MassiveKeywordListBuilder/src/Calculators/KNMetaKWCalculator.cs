@@ -155,7 +155,7 @@ namespace MassiveKeywordListBuilder.Calculators
 						maxIndex++;
 						if(nextThread!=null)
 						{
-							allThreads.Add(nextThread.GetHashCode(),nextThread);
+							allThreads[nextThread.GetHashCode()]=nextThread;
 						}
 						// Spawning waits on the same cap of three times maxThreads used by the
 						// list calculator.
@@ -227,6 +227,8 @@ namespace MassiveKeywordListBuilder.Calculators
 				return null;
 			}
 			Thread newthread = new Thread (new ThreadStart (MetaKWThread));
+			// Registered before it starts, so a Stop that aborts this run between the two finds it too.
+			allThreads[newthread.GetHashCode()]=newthread;
 			newthread.Start();
 			threadscount ++;
 			return newthread;
