@@ -552,17 +552,19 @@ namespace MassiveKeywordListBuilder {
 		#endregion
 
 		/// <summary>
-		/// Shows the vendor notice and checks the licence: without one the registration dialog
-		/// opens, and the program ends if it is still unregistered; a newer version is offered.
+		/// Shows the vendor notice and checks the licence with the server: unless it confirms the
+		/// stored licence the registration dialog opens, and the program ends if the server still
+		/// confirms none; a newer version is offered.
 		/// </summary>
 		private void KNMassiveKWList_Load(object sender, System.EventArgs e) {
 			serverinterface.LoadMessage();
 
 			RegistrationForm regform = new RegistrationForm(this);
 			int reg = regform.testReg();
-			if(setupstorage.reglicense == "") {
+			if(reg < 1) {
 				regform.ShowDialog(this);
-				if(setupstorage.reglicense == "") {
+				reg = regform.testReg();
+				if(reg < 1) {
 					// Closed once the window is made; closing inside Load breaks Mono's menu set-up.
 					BeginInvoke(new MethodInvoker(Close));
 					return;

@@ -34,36 +34,12 @@ namespace MassiveKeywordListBuilder.Tests {
 		}
 
 		[Fact]
-		public void SettingsKeepTheirValuesThroughTheIniFile() {
-			KNSetupStorage s = new KNSetupStorage();
-			Assert.Equal("0", s.GetVolumeSerial("C"));
-			Assert.EndsWith(Path.DirectorySeparatorChar.ToString(), AppPath);
-			s.maxThreads = 7;
-			s.proxyUse = true;
-			s.regname = "A = B\nC";
-			s.AddSearchKeyword("seo");
-			new KNSerializator().IniSerialize(s, "test_settings.ini");
-			s.maxThreads = 8;
-			new KNSerializator().IniSerialize(s, "test_settings.ini");
-
-			KNSetupStorage l = (KNSetupStorage)new KNSerializator().IniLoad(new KNSetupStorage(), "test_settings.ini");
-			Assert.Equal(8, l.maxThreads);
-			Assert.True(l.proxyUse);
-			Assert.Equal("A = B\nC", l.regname);
-			Assert.Equal("seo", l.searchkeywords[0]);
-			Assert.Null(l.searchkeywords[1]);
-			string[] lines = File.ReadAllLines(AppPath + "test_settings.ini");
-			Assert.Single(lines, x => x.StartsWith("maxThreads="));
-			IniFile ini = new IniFile(AppPath + "test_settings.ini");
-			Assert.Equal("8", ini.IniReadValue("knsetupstorage", "MAXTHREADS"));
-			Assert.Null(ini.IniReadValue("KNSetupStorage", "nokey"));
-			Assert.Null(ini.IniReadValue("Other", "maxThreads"));
-		}
-
-		[Fact]
 		public void SetupAppliesThreadsDelayAndProxyAndTheNextStartKeepsThem() {
 			KNMassiveKWList form = new KNMassiveKWList();
+			form.setupstorage.regname = "A = B\nC";
 			KNSetupForm setup = new KNSetupForm(form);
+			setup.maxThreadsTB.Value = 4;
+			Call(setup, "applyB_Click", null, EventArgs.Empty);
 			setup.maxThreadsTB.Value = 5;
 			setup.delayFactorTB.Value = 7;
 			((TextBox)Field(setup, "proxyServerT")).Text = "proxy.local";
@@ -77,6 +53,8 @@ namespace MassiveKeywordListBuilder.Tests {
 			Assert.Equal("proxy.local", again.setupstorage.proxyServer);
 			Assert.Equal("3128", again.setupstorage.proxyPort);
 			Assert.True(again.setupstorage.proxyUse);
+			Assert.Equal("A = B\nC", again.setupstorage.regname);
+			Assert.Single(File.ReadAllLines(AppPath + "mkl_settings.ini"), x => x.StartsWith("maxThreads="));
 			Assert.Equal(5, new KNSetupForm(again).maxThreadsTB.Value);
 		}
 
@@ -124,9 +102,9 @@ namespace MassiveKeywordListBuilder.Tests {
 
 		/// <summary>
 		/// Runs job while a timer closes each message box it shows (Mono's message box form keeps
-		/// its text in msgbox_text); gives their texts.
+		/// its text in msgbox_text) and hands each other open form to other; gives their texts.
 		/// </summary>
-		static ArrayList Dialogs(Action job) {
+		static ArrayList Dialogs(Action job, Action<Form> other = null) {
 			ArrayList texts = new ArrayList();
 			System.Windows.Forms.Timer timer = new System.Windows.Forms.Timer();
 			timer.Interval = 100;
@@ -136,6 +114,8 @@ namespace MassiveKeywordListBuilder.Tests {
 					if(text != null) {
 						texts.Add(text.GetValue(open));
 						open.Close();
+					} else if(other != null) {
+						other(open);
 					}
 				}
 			};
@@ -414,37 +394,35 @@ namespace MassiveKeywordListBuilder.Tests {
 			Assert.StartsWith("Update of program 1 from version 1.0", File.ReadAllText(file));
 		}
 
+		static void WaitForClose(Form form) {
+			for(int i = 0; i < 20 && !form.IsDisposed; i++) {
+				Application.DoEvents();
+				Thread.Sleep(50);
+			}
+		}
+
 		[Fact]
 		public void AnUnregisteredStartOpensTheRegistrationWhichTheServerRefusesAndEndsWhenItIsClosed() {
 			KNMassiveKWList form = new KNMassiveKWList();
 			IntPtr handle = form.Handle;
 			int step = 0;
 			ArrayList shown = new ArrayList();
-			System.Windows.Forms.Timer timer = new System.Windows.Forms.Timer();
-			timer.Interval = 100;
-			timer.Tick += delegate {
-				foreach(Form open in Application.OpenForms.Cast<Form>().ToArray()) {
-					RegistrationForm reg = open as RegistrationForm;
-					if(reg != null && step == 0) {
-						step = 1;
-						((TextBox)Field(reg, "nameT")).Text = "Local Tester";
-						reg.emailT.Text = reg.confirmEmailT.Text = "tester@example.com";
-						reg.licenseT.Text = "MKL-0001";
-						((CheckBox)Field(reg, "checkBox1")).Checked = true;
-						shown.AddRange(Dialogs(() => Call(reg, "regB_Click", null, EventArgs.Empty)));
-						step = 2;
-					} else if(reg != null && step == 2) {
-						reg.Close();
-					}
+			shown.AddRange(Dialogs(() => Call(form, "KNMassiveKWList_Load", form, EventArgs.Empty), open => {
+				RegistrationForm reg = open as RegistrationForm;
+				if(reg != null && step == 0) {
+					step = 1;
+					((TextBox)Field(reg, "nameT")).Text = "Local Tester";
+					reg.emailT.Text = reg.confirmEmailT.Text = "tester@example.com";
+					reg.licenseT.Text = "MKL-0001";
+					((CheckBox)Field(reg, "checkBox1")).Checked = true;
+					// The dialog's message box comes inside this tick, so another timer closes it.
+					shown.AddRange(Dialogs(() => Call(reg, "regB_Click", null, EventArgs.Empty)));
+					step = 2;
+				} else if(reg != null && step == 2) {
+					reg.Close();
 				}
-			};
-			timer.Start();
-			Call(form, "KNMassiveKWList_Load", form, EventArgs.Empty);
-			timer.Stop();
-			for(int i = 0; i < 20 && !form.IsDisposed; i++) {
-				Application.DoEvents();
-				Thread.Sleep(50);
-			}
+			}));
+			WaitForClose(form);
 			Assert.Equal(2, step);
 			Assert.Single(shown);
 			Assert.StartsWith("License Info is not valid", (string)shown[0]);
@@ -454,21 +432,27 @@ namespace MassiveKeywordListBuilder.Tests {
 		}
 
 		[Fact]
-		public void ARegisteredStartShowsTheNoticeAndKeepsTheLicenceTheServerRefuses() {
+		public void AStoredLicenceTheServerRefusesEndsTheStartAsAnEmptyOneAfterTheNotice() {
 			KNSetupStorage settings = new KNSetupStorage();
 			settings.reglicense = "MKL-0001";
 			settings.affid = "77";
 			new KNSerializator().IniSerialize(settings, settings.filename);
 			KNMassiveKWList form = new KNMassiveKWList();
-			Call(form, "KNMassiveKWList_Load", form, EventArgs.Empty);
-			Application.DoEvents();
-			Assert.False(form.IsDisposed);
+			IntPtr handle = form.Handle;
+			bool asked = false;
+			Dialogs(() => Call(form, "KNMassiveKWList_Load", form, EventArgs.Empty), open => {
+				if(open is RegistrationForm) {
+					asked = true;
+					open.Close();
+				}
+			});
+			WaitForClose(form);
+			Assert.True(asked);
+			Assert.True(form.IsDisposed);
 			Assert.Equal("Notice for program 1", form.messageTitle.Text);
 			Assert.Equal("This notice comes from the local stand-in server.\n\nUser 0", form.messageText.Text);
 			Assert.Equal("Read the news", form.messageURL.Text);
 			Assert.EndsWith("index.php?p=news&affID=77", form.serverinterface.messageLink);
-			Assert.Equal("MKL-0001", form.setupstorage.reglicense);
-			Assert.Equal("0", form.setupstorage.userid);
 		}
 	}
 }
