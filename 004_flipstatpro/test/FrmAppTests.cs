@@ -212,6 +212,11 @@ namespace flipstatpro.Tests
       Assert.Equal("Showing 10/25 records from 10 to 20 2/3", status());
       // Page 2 offers "<<", pages 1 to 3 and ">>".
       Assert.Equal(new[] { "<<", "1", "2", "3", ">>" }, page.DropDown.Items.Cast<ToolStripItem>().Select(i => i.Text));
+      // Five more fill the last page, and Next stays on it.
+      store(30);
+      pagingItem("toolStripButtonNext").PerformClick();
+      pagingItem("toolStripButtonNext").PerformClick();
+      Assert.Equal("Showing 10/30 records from 20 to 30 3/3", status());
     }
 
     [Fact]

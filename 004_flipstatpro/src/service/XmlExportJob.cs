@@ -165,9 +165,7 @@ namespace flipstatpro.service
                 // the exception escapes the job, because it is raised outside the try.
                 doc.Save(filePath);
             }
-            // This counts only the listings appended to the document. After a mid-page failure it
-            // equals the number of <listing> elements written, not the number of rows in the
-            // database.
+            // Reached only on success: the count of <listing> elements written.
             code = ResultCode.OK;
             return recordCount;
         }

@@ -144,7 +144,7 @@ namespace flipstatpro.model.entity
                 // Rows and total are fetched in separate queries, so the count may differ from the
                 // rows shown if data changes in between.
                 List<Listing> listings = ListingDAO.instance.select(filter);
-                total = ListingDAO.instance.count(filter);
+                total = Total = ListingDAO.instance.count(filter);
 
                 if (listings != null)
                 {

@@ -4,8 +4,8 @@ using welsarel.model.entity;
 namespace welsarel.model.dal.viewer
 {
     /// <summary>
-    /// Shows one page of entities at a time in a grid. Back stops at page 1; Next moves on only
-    /// from a full page.
+    /// Shows one page of entities at a time in a grid. Back stops at page 1; Next stops at the
+    /// last page.
     /// </summary>
     public abstract class EntityViewer<K, E> where E : IEntity<K>
     {
@@ -22,6 +22,7 @@ namespace welsarel.model.dal.viewer
         }
 
         public DataGridView Holder { get { return _holder; } }
+        protected int Total { get; set; } // the entities of all pages, as onLoad counted them
 
         /// <summary>
         /// Loads the given page; pages below 1 load page 1.
@@ -37,7 +38,7 @@ namespace welsarel.model.dal.viewer
 
         public void onNext()
         {
-            if (_numOfRows >= _pageSize)
+            if ((_page - 1) * _pageSize + _numOfRows < Total)
                 load(_page + 1);
         }
 
