@@ -551,6 +551,7 @@ Partial Public Class MainForm
         Dim i As Integer
         Dim DateArray(100) As Object
 
+        UpdateMedicalRecords() ' take the shown page's edits into the array first
         If AddMedDialog.ShowDialog = DialogResult.OK Then
             ' OK is selected, proceed with processing
 

@@ -469,6 +469,7 @@ Partial Public Class MainForm
 
         Dim TrainSession As String
 
+        UpdateTrainingRecords() ' take the shown page's edits into the array first
         'Display the Add Training Records Form to Input the Data
         If AddTrainingRecord.ShowDialog = Windows.Forms.DialogResult.OK Then
 

@@ -125,10 +125,11 @@ Public Class MainFormTests
             AddMed(run, #12/10/2026#, "Dr Smith", "Check up")
             AddMed(run, #1/3/2027#, "Dr Jones", "Vaccination")
             AddMed(run, #12/8/2026#, "Dr Green", "Puppy shots")
+            f.MedVetTextBox2.Text = "Dr Smith EDITED" ' an edit on the shown page, kept by the next Add Record
             AddMed(run, #11/20/2026#, "Dr Brown", "")
             AddMed(run, #11/21/2026#, "", "")
             Dim med = Function() File.ReadAllLines(run.Data("Rex.dat")).SkipWhile(Function(l) l <> "[MED]").Skip(1).TakeWhile(Function(l) l <> "[TRAIN]").ToArray()
-            Assert.Equal({"03/01/2027|Dr Jones|Vaccination|~", "10/12/2026|Dr Smith|Check up|~",
+            Assert.Equal({"03/01/2027|Dr Jones|Vaccination|~", "10/12/2026|Dr Smith EDITED|Check up|~",
                           "08/12/2026|Dr Green|Puppy shots|~", "20/11/2026|Dr Brown|~|~"}, med())
             Assert.Equal("Medical Record(s) 1 to 3 of 4", f.MedRecordCountLabel.Text)
             Assert.Equal("Dr Jones", f.MedVetTextBox1.Text)
@@ -164,14 +165,16 @@ Public Class MainFormTests
                                dlg.OK_Button.PerformClick()
                            End Sub)
                 f.TrainAddButton.PerformClick()
+                ' an edit on the shown page, kept by the next Add Record
+                If r.Item2 = "30 min" Then f.TrainSessionTextBox1.Text = "35 min"
             Next
             Dim train = Function() File.ReadAllLines(run.Data("Rex.dat")).SkipWhile(Function(l) l <> "[TRAIN]").Skip(1).ToArray()
-            Assert.Equal({"17/12/2026|15 min|Heel|Good", "14/12/2026|30 min|Sit, stay|None"}, train())
+            Assert.Equal({"17/12/2026|15 min|Heel|Good", "14/12/2026|35 min|Sit, stay|None"}, train())
             Assert.Equal("Training Record(s) 1 to 2 of 2", f.RecordCountLabel.Text)
             run.Expect(Sub(m) DogFileRun.Press(m, "Yes"))
             f.TrainRemoveButton1.PerformClick()
-            Assert.Equal({"14/12/2026|30 min|Sit, stay|None"}, train())
-            Assert.Equal("30 min", f.TrainSessionTextBox1.Text)
+            Assert.Equal({"14/12/2026|35 min|Sit, stay|None"}, train())
+            Assert.Equal("35 min", f.TrainSessionTextBox1.Text)
             Assert.Equal({"Add Training Record", "Record Successfully Added", "Add Training Record", "Record Successfully Added",
                           "Add Training Record", "Record NOT Added", "Confirm Delete"}, run.Seen.Skip(1))
         End Using
