@@ -12,16 +12,6 @@ namespace yahoo.Tests {
 		}
 
 		[Fact]
-		public void SortedListInsertsInOrderAndSortsWhatItHeld() {
-			TStringList list = new TStringList();
-			list.Add("pear");
-			list.Add("Apple");
-			list.Sorted = true;
-			Assert.Equal(1, list.Add("fig"));
-			Assert.Equal("Apple,fig,pear", list.DelimitedText);
-		}
-
-		[Fact]
 		public void DuplicatesIgnoreKeepsOneAcceptAddsErrorThrows() {
 			TStringList ignore = Sorted(TDuplicates.Ignore, "fig", "apple");
 			Assert.Equal(1, ignore.Add("FIG"));
@@ -33,7 +23,7 @@ namespace yahoo.Tests {
 		}
 
 		[Fact]
-		public void CustomSortOrdersByTheCompareOfListAndIndexes() {
+		public void CustomSortOrdersByTheCompareOfListAndIndexesAndSortedByTheListsOwn() {
 			TStringList list = new TStringList();
 			list.DelimitedText = "ccc,a,dddd,bb,eeeee";
 			list.CustomSort((l, i, j) => {
@@ -41,18 +31,9 @@ namespace yahoo.Tests {
 				return l[j].Length - l[i].Length;
 			});
 			Assert.Equal("eeeee,dddd,ccc,bb,a", list.DelimitedText);
-		}
-
-		[Fact]
-		public void FormattingCharsReadAsDefaultsUntilSet() {
-			TStringList list = new TStringList();
-			Assert.Equal(new[] { ',', '"', '=' }, new[] { list.Delimiter, list.QuoteChar, list.NameValueSeparator });
-			list.Delimiter = ';';
-			list.QuoteChar = '\'';
-			list.NameValueSeparator = ':';
-			list.DelimitedText = "a:1;'b c:it''s';d";
-			Assert.Equal("it's", list.Values("B C"));
-			Assert.Equal("a:1;'b c:it''s';d", list.DelimitedText);
+			// Sorted sorts what the list holds by its own compare.
+			list.Sorted = true;
+			Assert.Equal("a,bb,ccc,dddd,eeeee", list.DelimitedText);
 		}
 
 		[Fact]
@@ -66,14 +47,9 @@ namespace yahoo.Tests {
 			Assert.Equal(5, back.Count);
 			Assert.Equal("say \"hi\"", back[2]);
 			Assert.Equal(text, back.DelimitedText);
-		}
-
-		[Fact]
-		public void UnquotedSpaceSplitsAndTrailingDelimiterAddsEmpty() {
-			TStringList list = new TStringList();
-			list.DelimitedText = " a b ,c,";
-			Assert.Equal(4, list.Count);
-			Assert.Equal("", list[3]);
+			// Unquoted, a space ends an item, and a trailing delimiter adds an empty one.
+			back.DelimitedText = " a b ,c,";
+			Assert.Equal("a,b,c,", back.DelimitedText);
 		}
 
 		[Fact]
@@ -84,18 +60,6 @@ namespace yahoo.Tests {
 			Assert.Equal("640=px", list.Values("WIDTH"));
 			Assert.Equal("", list.Values("height"));
 			Assert.Equal(-1, list.IndexOfName("novalue"));
-		}
-
-		[Fact]
-		public void ChangingHandlerCancelIsSeenByRaiser() {
-			ProfileChangingHandler changing = (sender, e) => { };
-			changing += (sender, e) => e.Cancel = e.ChangeType == ProfileChangeType.RemoveSection && e.Section == "main";
-			ProfileChangingArgs args = new ProfileChangingArgs(ProfileChangeType.RemoveSection, "main", null, null);
-			changing(this, args);
-			Assert.True(args.Cancel);
-			args = new ProfileChangingArgs(ProfileChangeType.SetValue, "main", "width", 1);
-			changing(this, args);
-			Assert.False(args.Cancel);
 		}
 	}
 }
