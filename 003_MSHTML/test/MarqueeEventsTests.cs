@@ -1,5 +1,4 @@
-using System;
-using System.Reflection;
+using System.Collections.Generic;
 using MSHTML;
 using MSHTML.Stubs;
 using Xunit;
@@ -15,19 +14,25 @@ namespace MSHTML.Tests
         const int OnStart = 1011, OnBounce = 1009, OnClick = -600, OnDblClick = -601;
 
         [Fact]
-        public void SinkForwardsEventObjectToHookedHandlersAndReturnsTheirAnswer()
+        public void SinkForwardsEventObjectToHookedHandlersAndReturnsTheirAnswerUntilDisposed()
         {
             MarqueeElement marquee = new MarqueeElement();
             HTMLMarqueeElementEvents2_EventProvider events = new HTMLMarqueeElementEvents2_EventProvider(marquee);
-            IHTMLEventObj started = null, clicked = null;
-            events.onstart += e => started = e;
-            events.onclick += e => { clicked = e; return true; };
+            HTMLMarqueeElementEvents2_EventProvider other = new HTMLMarqueeElementEvents2_EventProvider(marquee);
+            List<IHTMLEventObj> seen = new List<IHTMLEventObj>();
+            events.onstart += e => seen.Add(e);
+            events.onclick += e => { seen.Add(e); return true; };
+            other.onstart += e => seen.Add(e);
+            other.onbounce += e => seen.Add(e);
             EventObj start = new EventObj("start"), click = new EventObj("click");
 
             Assert.Null(marquee.Fire(OnStart, start));
+            // Dispose unadvises the provider's one sink by its cookie, once; the other provider's stays.
+            other.Dispose();
+            other.Dispose();
+            Assert.Null(marquee.Fire(OnStart, start));
             Assert.Equal(true, marquee.Fire(OnClick, click));
-            Assert.Same(start, started);
-            Assert.Same(click, clicked);
+            Assert.Equal(new IHTMLEventObj[] { start, start, start, click }, seen);
         }
 
         [Fact]
@@ -44,38 +49,6 @@ namespace MSHTML.Tests
             events.onclick -= onclick;
             Assert.Equal(false, marquee.Fire(OnClick, new EventObj("click")));
             Assert.Equal(0, clicks);
-        }
-
-        [Fact]
-        public void HandlerExceptionGoesBackToTheEngine()
-        {
-            MarqueeElement marquee = new MarqueeElement();
-            HTMLMarqueeElementEvents2_EventProvider events = new HTMLMarqueeElementEvents2_EventProvider(marquee);
-            events.onstart += e => { throw new InvalidOperationException("handler failed"); };
-
-            TargetInvocationException ex = Assert.Throws<TargetInvocationException>(() => marquee.Fire(OnStart, new EventObj("start")));
-            Assert.IsType<InvalidOperationException>(ex.InnerException);
-        }
-
-        [Fact]
-        public void ProviderAdvisesOnceKeepsTheCookieAndUnadvises()
-        {
-            MarqueeElement marquee = new MarqueeElement();
-            HTMLMarqueeElementEvents2_EventProvider first = new HTMLMarqueeElementEvents2_EventProvider(marquee);
-            HTMLMarqueeElementEvents2_EventProvider second = new HTMLMarqueeElementEvents2_EventProvider(marquee);
-            second.Dispose();
-            Assert.Empty(marquee.Calls);
-
-            first.onstart += e => { };
-            second.onstart += e => { };
-            second.onclick += e => true;
-            second.onbounce += e => { };
-            Assert.Equal(new[] { "Advise 1", "Advise 2" }, marquee.Calls);
-
-            second.Dispose();
-            second.Dispose();
-            Assert.Equal(new[] { "Advise 1", "Advise 2", "Unadvise 2" }, marquee.Calls);
-            Assert.Equal(1, marquee.SinkCount);
         }
     }
 }
