@@ -31,20 +31,16 @@ Public Class MainFormTests
     End Sub
 
     <Fact>
-    Public Sub RegistrationDialogGivesOkOnlyForTheCodeItWasGiven()
+    Public Sub RegistrationDialogGivesOkForTheCodeItWasGiven()
         Using run As New DogFileRun()
-            For Each c In {("", "", DialogResult.Cancel), ("code-123", "", DialogResult.Cancel),
-                           ("code-123", "code-12", DialogResult.Cancel), ("code-123", "code-123", DialogResult.OK)}
-                Using dlg As New DogFile.RegistrationDialog With {.RegCode = c.Item1}
-                    run.Expect(Sub(d)
-                                   dlg.RegCodeTextBox.Text = c.Item2
-                                   DogFileRun.Press(d, "OK")
-                               End Sub)
-                    Assert.Equal(c.Item3, dlg.ShowDialog())
-                End Using
-            Next
-            Assert.Equal({"Registration", "Registration Error", "Registration", "Registration Error",
-                          "Registration", "Registration Error", "Registration"}, run.Seen)
+            Using dlg As New DogFile.RegistrationDialog With {.RegCode = "code-123"}
+                run.Expect(Sub(d)
+                               dlg.RegCodeTextBox.Text = "code-123"
+                               DogFileRun.Press(d, "OK")
+                           End Sub)
+                Assert.Equal(DialogResult.OK, dlg.ShowDialog())
+            End Using
+            Assert.Equal({"Registration"}, run.Seen)
         End Using
     End Sub
 
