@@ -131,7 +131,7 @@ namespace AxSHDocVw {
 						textT.Text = "The page " + url + " could not be loaded.";
 						if(NavigateError != null) { NavigateError(this, new DWebBrowserEvents2_NavigateErrorEvent(this, url, "", status, false)); }
 					} else {
-						document = new HTMLDocument(page);
+						document = new HTMLDocument(page, picture);
 						textT.Text = PageText(page);
 					}
 					pictureP.Image = picture;
@@ -188,9 +188,11 @@ namespace AxSHDocVw {
 	public class HTMLDocument : MSHTML.IHTMLDocument2 {
 		private HTMLBody bodyElement;
 		private string page;
+		private System.Drawing.Image picture;
 
-		public HTMLDocument(string page) {
+		public HTMLDocument(string page, System.Drawing.Image picture) {
 			this.page = page;
+			this.picture = picture;
 			Match m = Regex.Match(page, @"<body[^>]*>(.*?)(</body>|$)", RegexOptions.IgnoreCase | RegexOptions.Singleline);
 			bodyElement = new HTMLBody(m.Success ? m.Groups[1].Value : page);
 		}
@@ -198,7 +200,8 @@ namespace AxSHDocVw {
 		public MSHTML.IHTMLElement body { get { return bodyElement; } }
 
 		/// <summary>
-		/// "Print" prints the page's text, after the print dialog when showUI is set; other commands are not known.
+		/// "Print" prints the page's picture, or its text wrapped at the margins, after the print dialog when showUI
+		/// is set; other commands are not known.
 		/// </summary>
 		public bool execCommand(string cmdID, bool showUI, object value) {
 			if(cmdID != "Print") { return false; }
@@ -206,11 +209,32 @@ namespace AxSHDocVw {
 			int next = 0;
 			PrintDocument pd = new PrintDocument();
 			pd.PrintPage += delegate(object sender, PrintPageEventArgs e) {
+				// Laid out in points, the unit the graphics is set to (Mono's print graphics draws text in points
+				// whatever its unit); the margins are in hundredths of an inch.
+				e.Graphics.PageUnit = GraphicsUnit.Point;
+				RectangleF margins = new RectangleF(e.MarginBounds.X * 0.72f, e.MarginBounds.Y * 0.72f, e.MarginBounds.Width * 0.72f, e.MarginBounds.Height * 0.72f);
+				if(picture != null) {
+					// The picture at its size, or shrunk to the margins.
+					SizeF size = new SizeF(picture.Width * 72f / picture.HorizontalResolution, picture.Height * 72f / picture.VerticalResolution);
+					float scale = Math.Min(1f, Math.Min(margins.Width / size.Width, margins.Height / size.Height));
+					e.Graphics.DrawImage(picture, margins.Left, margins.Top, size.Width * scale, size.Height * scale);
+					return;
+				}
 				Font font = new Font(FontFamily.GenericSansSerif, 10);
-				float y = e.MarginBounds.Top;
-				while(next < lines.Length && y + font.GetHeight(e.Graphics) <= e.MarginBounds.Bottom) {
-					e.Graphics.DrawString(lines[next++].TrimEnd('\r'), font, Brushes.Black, e.MarginBounds.Left, y);
-					y += font.GetHeight(e.Graphics);
+				float height = font.GetHeight(e.Graphics);
+				StringFormat oneLine = new StringFormat();
+				oneLine.FormatFlags = StringFormatFlags.LineLimit;
+				float y = margins.Top;
+				while(next < lines.Length && y + height <= margins.Bottom) {
+					// What fits on a line is printed, the rest of a longer one goes on the next line.
+					string line = lines[next].TrimEnd('\r');
+					int fitted, filled;
+					e.Graphics.MeasureString(line, font, new SizeF(margins.Width, height * 1.5f), oneLine, out fitted, out filled);
+					fitted = Math.Min(line.Length, Math.Max(1, fitted));
+					e.Graphics.DrawString(line.Substring(0, fitted), font, Brushes.Black, margins.Left, y);
+					lines[next] = line.Substring(fitted).TrimStart();
+					if(lines[next].Length == 0) { next++; }
+					y += height;
 				}
 				e.HasMorePages = next < lines.Length;
 			};

@@ -59,6 +59,8 @@ namespace MassiveKeywordListBuilder {
 		private ColumnHeader columnHeader5;
 		private MainMenu mainMenu1;
 		private MenuItem fileMI;
+		private MenuItem pageSetupMI;
+		private MenuItem previewMI;
 		private MenuItem printMI;
 		private MenuItem exitMI;
 		private MenuItem toolsMI;
@@ -174,6 +176,8 @@ namespace MassiveKeywordListBuilder {
 			this.distributorB = new System.Windows.Forms.Button();
 			this.mainMenu1 = new System.Windows.Forms.MainMenu();
 			this.fileMI = new System.Windows.Forms.MenuItem();
+			this.pageSetupMI = new System.Windows.Forms.MenuItem();
+			this.previewMI = new System.Windows.Forms.MenuItem();
 			this.printMI = new System.Windows.Forms.MenuItem();
 			this.exitMI = new System.Windows.Forms.MenuItem();
 			this.toolsMI = new System.Windows.Forms.MenuItem();
@@ -433,19 +437,33 @@ namespace MassiveKeywordListBuilder {
 			// 
 			this.fileMI.Index = 0;
 			this.fileMI.MenuItems.AddRange(new System.Windows.Forms.MenuItem[] {
+																				   this.pageSetupMI,
+																				   this.previewMI,
 																				   this.printMI,
 																				   this.exitMI});
 			this.fileMI.Text = "&File";
 			// 
+			// pageSetupMI
+			// 
+			this.pageSetupMI.Index = 0;
+			this.pageSetupMI.Text = "Page Set&up...";
+			this.pageSetupMI.Click += new System.EventHandler(this.printMI_Click);
+			// 
+			// previewMI
+			// 
+			this.previewMI.Index = 1;
+			this.previewMI.Text = "Print Pre&view...";
+			this.previewMI.Click += new System.EventHandler(this.printMI_Click);
+			// 
 			// printMI
 			// 
-			this.printMI.Index = 0;
+			this.printMI.Index = 2;
 			this.printMI.Text = "&Print...";
 			this.printMI.Click += new System.EventHandler(this.printMI_Click);
 			// 
 			// exitMI
 			// 
-			this.exitMI.Index = 1;
+			this.exitMI.Index = 3;
 			this.exitMI.Text = "E&xit";
 			this.exitMI.Click += new System.EventHandler(this.exitMI_Click);
 			// 
@@ -840,8 +858,10 @@ namespace MassiveKeywordListBuilder {
 				MessageBox.Show(this, "Can not check for update at this time, please try again later.", KNSetupStorage.PROGRAM_NAME, MessageBoxButtons.OK, MessageBoxIcon.Error);
 		}
 
+		// Page Setup, Print Preview and Print are of one print of the list, which keeps the page set up.
+		private TabPrint printavto = new TabPrint();
+
 		private void printMI_Click(object sender, System.EventArgs e) {
-			TabPrint printavto = new TabPrint();
 			Graphics gr = CreateGraphics();
 			printavto.m_fDpi = gr.DpiX;
 			gr.Dispose();
@@ -853,7 +873,12 @@ namespace MassiveKeywordListBuilder {
 			printavto.listView2 = null;
 			try {
 				printavto.Font = Font;
-				printavto.PrintPreview();
+				if(sender == pageSetupMI)
+					printavto.PageSetup();
+				else if(sender == previewMI)
+					printavto.PrintPreview();
+				else
+					printavto.Print();
 			} catch(Exception ex) {
 				MessageBox.Show(this, ex.Message, KNSetupStorage.PROGRAM_NAME, MessageBoxButtons.OK, MessageBoxIcon.Error);
 			}

@@ -71,7 +71,10 @@ namespace MassiveKeywordListBuilder
 			m_nPageNumber=1;
 			m_ListView=listView1;
 			m_nPageNumber=1;
+			// Mono's preview leaves its controller on the document, by which Print would print to a preview.
+			PrintController controller = m_printDoc.PrintController;
 			m_previewDlg.ShowDialog();
+			m_printDoc.PrintController = controller;
 		}
 
 		public void Print()
@@ -175,6 +178,14 @@ namespace MassiveKeywordListBuilder
 				bounds = new RectangleF(bounds.X/m_fDpi*100f, bounds.Y/m_fDpi*100f,
 					bounds.Width/m_fDpi*100f, bounds.Height/m_fDpi*100f);
 			}
+			else if(graph.IsVisibleClipEmpty)	// Mono's printer
+			{
+				// Its graphics has no clip, serves every page and draws text in points whatever the page
+				// unit: the page is drawn from its corner in points scaled to hundredths of an inch.
+				bounds = e.MarginBounds;
+				graph.PageUnit = GraphicsUnit.Point;
+				graph.Transform = new System.Drawing.Drawing2D.Matrix(0.72f, 0, 0, 0.72f, 0, 0);
+			}
 			else 
 			{
 				// Calculate offset from corner of page
@@ -209,10 +220,8 @@ namespace MassiveKeywordListBuilder
 
 			// set scale for the page
 			graph.ScaleTransform(scaleFactor, scaleFactor);
-			// One page unit is a hundredth of an inch, the unit of the width table and of the
-			// converted row heights.
-			graph.PageUnit = GraphicsUnit.Inch;
-			graph.PageScale = 0.01f;
+			// The page is drawn in the graphics' own unit, a hundredth of an inch on a printer (libgdiplus
+			// ignores PageScale), the unit of the width table and of the converted row heights.
 			// output columns headers
 			nEndCol = 0;
 			ypos = rect.Top;

@@ -1,4 +1,5 @@
 using System.Collections;
+using System.Drawing;
 using System.Drawing.Printing;
 using System.Reflection;
 using System.Windows.Forms;
@@ -111,6 +112,44 @@ namespace MassiveKeywordListBuilder.Tests {
 			int sum = 0;
 			foreach(int c in counts) sum += c;
 			Assert.Equal(200, sum);
+		}
+
+		[Fact]
+		public void PrintedPageHasTheTableInsideTheMarginsInHundredthsOfAnInch() {
+			Form form = new Form();
+			ListView list = new ListView();
+			list.View = View.Details;
+			form.Controls.Add(list);
+			for(int c = 0; c < 4; c++) list.Columns.Add("Column " + c, 96, HorizontalAlignment.Left);
+			list.Items.Add(new ListViewItem(new string[] { "keyword", "1", "2", "3" }));
+			form.Show();
+			TabPrint print = new TabPrint();
+			print.listView1 = list;
+			print.Font = form.Font;
+			// The pages are kept as pictures of a hundredth of an inch a pixel instead of going to the printer.
+			PreviewPrintController pages = new PreviewPrintController();
+			((PrintDocument)Field(print, "m_printDoc")).PrintController = pages;
+			// The print dialog is answered OK.
+			Timer ok = new Timer();
+			ok.Tick += delegate {
+				foreach(Form open in new ArrayList(Application.OpenForms))
+					if(open != form) open.DialogResult = DialogResult.OK;
+			};
+			ok.Start();
+			print.Print();
+			ok.Dispose();
+			form.Dispose();
+
+			// The header row's gray, below the title, runs from the left margin over four columns of an inch each.
+			Bitmap page = (Bitmap)pages.GetPreviewPageInfo()[0].Image;
+			int y = 100 + 2 * form.Font.Height + 5, left = -1, right = -1;
+			for(int x = 0; x < page.Width; x++)
+				if(page.GetPixel(x, y).ToArgb() == Color.LightGray.ToArgb()) {
+					if(left < 0) left = x;
+					right = x;
+				}
+			Assert.InRange(left, 100, 102);
+			Assert.InRange(right, 100 + 4 * 101 - 3, 100 + 4 * 101);
 		}
 	}
 }
