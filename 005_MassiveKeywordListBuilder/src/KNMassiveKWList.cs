@@ -658,6 +658,7 @@ namespace MassiveKeywordListBuilder {
 			buildB.Enabled = false;
 			statsB.Enabled = false;
 			stopB.Enabled = true;
+			UtilStore.requests = 0;
 			calcthrd = new Thread(start);
 			calcthrd.IsBackground = true;
 			calcthrd.Start();
@@ -695,6 +696,7 @@ namespace MassiveKeywordListBuilder {
 				return;
 			}
 			calcthrd = null;
+			UtilStore.requests = -1;
 			buildB.Enabled = true;
 			statsB.Enabled = true;
 			stopB.Enabled = false;

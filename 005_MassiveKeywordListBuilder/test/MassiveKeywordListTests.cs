@@ -211,6 +211,92 @@ namespace MassiveKeywordListBuilder.Tests {
 			Assert.StartsWith("Stopped.", ((Label)Field(form, "statusL")).Text);
 		}
 
+		static void UseProxy(KNMassiveKWList form, LocalProxy proxy) {
+			form.setupstorage.proxyUse = true;
+			form.setupstorage.proxyServer = "127.0.0.1";
+			form.setupstorage.proxyPort = proxy.Port.ToString();
+		}
+
+		[Fact]
+		public void ABuildAfterStopRunsAtOnce() {
+			KNMassiveKWList form = new KNMassiveKWList();
+			IntPtr handle = form.Handle;
+			form.setupstorage.maxThreads = 10;
+			form.setupstorage.delayFreqFactorTB = 1000;
+			bool hang = false;
+			int hung = 0;
+			ManualResetEvent release = new ManualResetEvent(false);
+			// Passes the requests on to the stand-ins; while hang is set it keeps them open, as a slow site does.
+			using(LocalProxy proxy = new LocalProxy(url => {
+				if(hang) {
+					Interlocked.Increment(ref hung);
+					release.WaitOne();
+				}
+				return new WebClient().DownloadString(url);
+			})) {
+				try {
+					UseProxy(form, proxy);
+					form.keywT.Text = "espresso machine";
+					Call(form, "buildB_Click", null, EventArgs.Empty);
+					for(int i = 0; i < 250 && form.keywordLV.Items.Count < 30; i++) {
+						Application.DoEvents();
+						Thread.Sleep(20);
+					}
+					hang = true;
+					// Two open requests for each of the three search hosts fill their connections.
+					for(int i = 0; i < 250 && hung < 6; i++) {
+						Application.DoEvents();
+						Thread.Sleep(20);
+					}
+					Call(form, "stopB_Click", null, EventArgs.Empty);
+					WaitForEnd(form);
+					hang = false;
+
+					form.maxkeywordsCN.Value = 30;
+					DateTime start = DateTime.Now;
+					Call(form, "buildB_Click", null, EventArgs.Empty);
+					WaitForEnd(form);
+					Assert.InRange((DateTime.Now - start).TotalMilliseconds, 0, form.setupstorage.connectionTimeout / 3);
+					Assert.StartsWith("Done. 30 keywords", ((Label)Field(form, "statusL")).Text);
+				} finally {
+					release.Set();
+				}
+			}
+		}
+
+		[Fact]
+		public void RequestsOfABuildPauseForTheSetDelayAfterTheSetNumberAndStopEndsThePause() {
+			ArrayList times = ArrayList.Synchronized(new ArrayList());
+			KNMassiveKWList form = new KNMassiveKWList();
+			IntPtr handle = form.Handle;
+			form.setupstorage.delayFreqFactorTB = 2;
+			form.setupstorage.delayFactorTB = 1000;
+			using(LocalProxy proxy = new LocalProxy(url => {
+				times.Add(DateTime.Now);
+				return new WebClient().DownloadString(url);
+			})) {
+				UseProxy(form, proxy);
+				form.keywT.Text = "espresso machine";
+				Call(form, "buildB_Click", null, EventArgs.Empty);
+				for(int i = 0; i < 300 && times.Count < 7; i++) {
+					Application.DoEvents();
+					Thread.Sleep(20);
+				}
+				Call(form, "stopB_Click", null, EventArgs.Empty);
+				WaitForEnd(form);
+				DateTime[] t = times.Cast<DateTime>().OrderBy(x => x).ToArray();
+				Assert.InRange(t.Length, 7, 8);
+				// Every second request waits a second; the others follow at once.
+				for(int i = 1; i < t.Length; i++) {
+					double gap = (t[i] - t[i - 1]).TotalMilliseconds;
+					Assert.InRange(gap, i % 2 == 0 ? 900 : 0, i % 2 == 0 ? 2000 : 500);
+				}
+				// The request waiting at Stop is not sent.
+				Thread.Sleep(1200);
+				Assert.Equal(t.Length, times.Count);
+			}
+		}
+
 		[Fact]
 		public void RelatedSearchesEndAtRelatedNames() {
 			ArrayList ask = new ArrayList();

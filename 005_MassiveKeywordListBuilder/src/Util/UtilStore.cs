@@ -4,6 +4,7 @@ using System.Net;
 using System.Text;
 using System.Collections;
 using System.Text.RegularExpressions;
+using System.Threading;
 using MassiveKeywordListBuilder.Storages;
 
 namespace MassiveKeywordListBuilder.Util {
@@ -18,6 +19,11 @@ namespace MassiveKeywordListBuilder.Util {
 		/// One cookie container for every request, so a login stays in force for later downloads.
 		/// </summary>
 		public static CookieContainer _cookies = new CookieContainer();
+
+		/// <summary>
+		/// Requests of the running build or statistics run, for Setup's connection delay; -1 outside a run.
+		/// </summary>
+		public static int requests = -1;
 
 		public UtilStore() {
 		}
@@ -57,9 +63,18 @@ namespace MassiveKeywordListBuilder.Util {
 		}
 
 		private static string Download(string url, string postdata, KNMassiveKWList mainform, bool usecookies) {
+			// Setup's connection delay: after every delayFreqFactorTB requests of a run the next one waits
+			// delayFactorTB ms, and the run's other requests wait behind it.
+			if(mainform != null && requests >= 0)
+				lock(typeof(UtilStore)) {
+					if(requests > 0 && requests % mainform.setupstorage.delayFreqFactorTB == 0)
+						Thread.Sleep(mainform.setupstorage.delayFactorTB);
+					requests++;
+				}
+			HttpWebRequest myRequest = null;
 			HttpWebResponse myResponse = null;
 			try {
-				HttpWebRequest myRequest = CreateRequest(url, mainform, usecookies);
+				myRequest = CreateRequest(url, mainform, usecookies);
 				if(postdata != null) {
 					byte[] data = Encoding.ASCII.GetBytes(postdata);
 					myRequest.Method = "POST";
@@ -81,6 +96,10 @@ namespace MassiveKeywordListBuilder.Util {
 				sr.Close();
 				return content;
 			} catch(Exception e) {
+				// A failed request is ended, also one whose thread Stop aborts (Mono reports that as a
+				// WebException), so it does not keep its connection from the next requests to the host.
+				if(myRequest != null)
+					myRequest.Abort();
 				Logger.Log(e, " URL=" + url.Split('?')[0], "250fkdjgnfd8fgh");
 				return "";
 			} finally {
