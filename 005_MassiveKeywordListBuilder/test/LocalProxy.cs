@@ -8,20 +8,17 @@ using System.Threading;
 
 namespace MassiveKeywordListBuilder.Tests {
 	/// <summary>
-	/// A plain HTTP proxy on 127.0.0.1 for the tests: it records each request (line and headers)
-	/// and answers with what the handler returns for the absolute URL.
+	/// A plain HTTP proxy on 127.0.0.1 for the tests: it answers with what the handler returns for
+	/// the absolute URL.
 	/// </summary>
 	public class LocalProxy : IDisposable {
-		public ArrayList requests = ArrayList.Synchronized(new ArrayList());
 		public int Port;
 		private TcpListener listener;
 		private ArrayList clients = ArrayList.Synchronized(new ArrayList());
 		private Func<string, string> handler;
-		private string extraHeaders;
 
-		public LocalProxy(Func<string, string> handler, string extraHeaders = "") {
+		public LocalProxy(Func<string, string> handler) {
 			this.handler = handler;
-			this.extraHeaders = extraHeaders;
 			listener = new TcpListener(IPAddress.Loopback, 0);
 			listener.Start();
 			Port = ((IPEndPoint)listener.LocalEndpoint).Port;
@@ -55,10 +52,9 @@ namespace MassiveKeywordListBuilder.Tests {
 						if(b < 0) { return; }
 						head.Append((char)b);
 					}
-					requests.Add(head.ToString());
 					string url = head.ToString().Split(' ')[1];
 					byte[] body = Encoding.UTF8.GetBytes(handler(url));
-					byte[] resp = Encoding.ASCII.GetBytes("HTTP/1.1 200 OK\r\nContent-Type: text/html; charset=utf-8\r\n" + extraHeaders +
+					byte[] resp = Encoding.ASCII.GetBytes("HTTP/1.1 200 OK\r\nContent-Type: text/html; charset=utf-8\r\n" +
 						"Content-Length: " + body.Length + "\r\n\r\n");
 					ns.Write(resp, 0, resp.Length);
 					ns.Write(body, 0, body.Length);

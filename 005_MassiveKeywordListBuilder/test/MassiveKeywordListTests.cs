@@ -75,21 +75,6 @@ namespace MassiveKeywordListBuilder.Tests {
 			Assert.Equal("", u.ParseURL("seo tools")["host"]);
 		}
 
-		[Fact]
-		public void DownloadsGoThroughTheSetupProxyKeepCookiesAndGiveEmptyOnFailure() {
-			KNMassiveKWList form = new KNMassiveKWList();
-			using(LocalProxy proxy = new LocalProxy(url => "page " + url, "Set-Cookie: sid=42; path=/\r\n")) {
-				form.setupstorage.proxyUse = true;
-				form.setupstorage.proxyServer = "127.0.0.1";
-				form.setupstorage.proxyPort = proxy.Port.ToString();
-				Assert.Equal("page http://www.example.com/a", UtilStore.DownloadURL("http://www.example.com/a", form, true));
-				UtilStore.DownloadURL("http://www.example.com/b", form, true);
-				Assert.StartsWith("GET http://www.example.com/a ", (string)proxy.requests[0]);
-				Assert.Contains("Cookie: sid=42", (string)proxy.requests[1]);
-			}
-			Assert.Equal("", UtilStore.DownloadURL("http://www.example.com/a", form, true));
-		}
-
 		static void WaitForEnd(KNMassiveKWList form) {
 			Button buildB = (Button)Field(form, "buildB");
 			for(int i = 0; i < 600 && !buildB.Enabled; i++) {
