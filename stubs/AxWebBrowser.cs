@@ -144,28 +144,34 @@ namespace AxSHDocVw {
 			t.Start();
 		}
 
-		// What is to run on the control's thread before it has a window: a page fetched that fast would
-		// otherwise be shown from the fetching thread.
+		// What is to run on the control's thread, in the order it came (DownloadBegin before the page it
+		// begins), kept until the control has a window: a page fetched that fast would otherwise be shown
+		// from the fetching thread.
 		private ArrayList pending = new ArrayList();
 		private bool created = false;
 
 		protected override void OnHandleCreated(EventArgs e) {
 			base.OnHandleCreated(e);
-			MethodInvoker[] waiting;
-			lock(pending) {
-				created = true;
-				waiting = (MethodInvoker[])pending.ToArray(typeof(MethodInvoker));
-				pending.Clear();
-			}
-			foreach(MethodInvoker m in waiting) { BeginInvoke(m); }
+			lock(pending) { created = true; }
+			BeginInvoke(new MethodInvoker(RunPending));
 		}
 
 		private void OnUI(MethodInvoker m) {
 			lock(pending) {
-				if(!created) { pending.Add(m); return; }
+				pending.Add(m);
+				if(!created) { return; }
 			}
 			if(!IsHandleCreated) { return; }
-			if(InvokeRequired) { BeginInvoke(m); } else { m(); }
+			if(InvokeRequired) { BeginInvoke(new MethodInvoker(RunPending)); } else { RunPending(); }
+		}
+
+		private void RunPending() {
+			MethodInvoker[] waiting;
+			lock(pending) {
+				waiting = (MethodInvoker[])pending.ToArray(typeof(MethodInvoker));
+				pending.Clear();
+			}
+			foreach(MethodInvoker m in waiting) { m(); }
 		}
 
 		/// <summary>

@@ -87,8 +87,7 @@ namespace MassiveKeywordListBuilder {
 			"Keyword Misspelling Generator", "Competition Finder", "Authority Finder",
 			"View URL's Google Back Links", "View URL's Yahoo Back Links", "View URL's MSN Back Links",
 			"View URL's Google Indexed Pages", "View URL's Yahoo Indexed Pages", "View URL's MSN Indexed Pages",
-			"View Overture Top Bids", "View Google AdWords Traffic Estimator", "Top Site's Meta Tag Keywords",
-			"View URL's Back Links 6", "View URL's Back Links 7", "View URL's Back Links 8", "View URL's Back Links 9"};
+			"View Overture Top Bids", "View Google AdWords Traffic Estimator", "Top Site's Meta Tag Keywords"};
 		private static int[] toolIds = new int[] {
 			KNServerTool.TOOL_SE_Rank_Checker, KNServerTool.TOOL_Advanced_KW_Rank_Checker, KNServerTool.TOOL_Common_Words_Google_Rank_Checking, KNServerTool.TOOL_Page_Text_Rank_Checker,
 			KNServerTool.TOOL_Multiple_Keyword_Phrase_Rank_Checker, KNServerTool.TOOL_Spider_Tester_Tool, KNServerTool.TOOL_Search_Engine_Saturation, KNServerTool.TOOL_Page_Comparison_Tool,
@@ -96,8 +95,7 @@ namespace MassiveKeywordListBuilder {
 			KNServerTool.TOOL_Keyword_Misspelling_Generator, KNServerTool.TOOL_Competition_Finder, KNServerTool.TOOL_Authority_Finder,
 			KNServerTool.TOOL_View_URLs_Google_Back_Links, KNServerTool.TOOL_View_URLs_Yahoo_Back_Links, KNServerTool.TOOL_View_URLs_MSN_Back_Links,
 			KNServerTool.TOOL_View_URLs_Google_Indexed_Pages, KNServerTool.TOOL_View_URLs_Yahoo_Indexed_Pages, KNServerTool.TOOL_View_URLs_MSN_Indexed_Pages,
-			KNServerTool.TOOL_View_Overture_Top_Bids, KNServerTool.TOOL_View_Google_Adwords_Traffic_Estimator, KNServerTool.TOOL_Top_Sites_Meta_Tag_Keywords,
-			KNServerTool.TOOL_View_URLs_Back_Links6, KNServerTool.TOOL_View_URLs_Back_Links7, KNServerTool.TOOL_View_URLs_Back_Links8, KNServerTool.TOOL_View_URLs_Back_Links9};
+			KNServerTool.TOOL_View_Overture_Top_Bids, KNServerTool.TOOL_View_Google_Adwords_Traffic_Estimator, KNServerTool.TOOL_Top_Sites_Meta_Tag_Keywords};
 
 		private delegate void ListProgressDelegate(ArrayList items, int count, bool finished);
 		private delegate void StatsProgressDelegate(ArrayList items, int done, int total);

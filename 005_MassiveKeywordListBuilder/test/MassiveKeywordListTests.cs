@@ -395,6 +395,22 @@ namespace MassiveKeywordListBuilder.Tests {
 		}
 
 		[Fact]
+		public void ABuiltListHoldsASiteRowWhichARightClickTakesAsASite() {
+			KNMassiveKWList form = new KNMassiveKWList();
+			IntPtr handle = form.Handle;
+			form.keywT.Text = "herb compost";
+			form.maxkeywordsCN.Value = 20;
+			Call(form, "buildB_Click", null, EventArgs.Empty);
+			WaitForEnd(form);
+			ListViewItem site = form.keywordLV.Items.Cast<ListViewItem>().First(x => x.Text.Contains("."));
+			// The menu stays open until it is hidden (Mono's ContextMenu.Hide is internal); its loop runs this.
+			form.BeginInvoke(new MethodInvoker(() => Call(Field(form, "contextMenu1"), "Hide")));
+			Call(form, "keywordLV_MouseDown", form.keywordLV, new MouseEventArgs(MouseButtons.Right, 1, site.Bounds.X + 2, site.Bounds.Y + 2, 0));
+			Assert.Equal(KNMassiveKWList.CMENU_WEBSITE, form.contentMenuType);
+			Assert.Equal(site.Text, form.contentMenuStr);
+		}
+
+		[Fact]
 		public void UpdateDownloadsTheFileThroughTheSetupProxy() {
 			KNMassiveKWList form = new KNMassiveKWList();
 			form.setupstorage.proxyUse = true;

@@ -1,5 +1,6 @@
 # Stand-in for the web searches 005 reads: related searches of Ask, Lycos and Search.com, and the result
-# pages of AltaVista, all computed from the search and the topics of stubs/data/keywords.txt.
+# pages of AltaVista, all computed from the search and the topics of stubs/data/keywords.txt; the related
+# searches include the host names of the sites that fit the search.
 from urllib.parse import quote_plus
 from sites.words import e, number, narrower, pages, related, results, words
 
@@ -19,8 +20,14 @@ def names(q):
     return [s["title"] for s, k in pages(q) if k is None][:3]
 
 
+def hosts(q):
+    """Host names of the sites with pages that fit q (some without "www."), q itself left out."""
+    fit = [s["host"][4 * number(0, 1, q, s["host"]):] for s, k in pages(q) if k]
+    return [h for i, h in enumerate(fit) if h not in fit[:i] and h != q.strip().lower()][:2]
+
+
 def ask(q):
-    rel = (related(q) + narrower(q))[:8]
+    rel = (related(q) + narrower(q))[:8] + hosts(q)
     cells = "".join('<tr><td class="p5_0"><a href="/web?q=%s&qsrc=1">%s</a></td></tr>\n' % (quote_plus(p), e(p)) for p in rel)
     cells += '<tr><td class="t">Related Names</td></tr>\n' + "".join(
         '<tr><td class="p5_0"><a href="/web?q=%s&qsrc=2">%s</a></td></tr>\n' % (quote_plus(n), e(n)) for n in names(q))
@@ -28,7 +35,7 @@ def ask(q):
 
 
 def lycos(q):
-    rel = narrower(q) + related(q)[::-1][:4]
+    rel = narrower(q) + related(q)[::-1][:4] + hosts(q)
     items = "".join('<div class="rslts_zoomitm"><a href="/?query=%s">%s</a></div>\n' % (quote_plus(p), e(p)) for p in rel)
     items += "<strong>Related Names</strong>\n" + "".join(
         '<div class="rslts_zoomitm"><a href="/?query=%s">%s</a></div>\n' % (quote_plus(n), e(n)) for n in names(q))
@@ -39,7 +46,7 @@ def searchcom(q):
     qw, rel = words(q), related(q)
     out = result_list(q)
     for head, lst in (("Narrow Your Search", [p for p in rel if qw <= words(p)] + narrower(q)),
-                      ("Expand Your Search", [p for p in rel if not qw <= words(p)][:8])):
+                      ("Expand Your Search", [p for p in rel if not qw <= words(p)][:8] + hosts(q))):
         if lst:
             out += "\n<h2>%s</h2><ul>%s</ul>" % (head, "".join(
                 '<li><a href="/search?q=%s">%s</a></li>' % (quote_plus(p), e(p)) for p in lst))

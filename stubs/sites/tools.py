@@ -1,12 +1,13 @@
 # Stand-in for the pages 005's server tools show: the SEO tools of tools.example (a form and a result
-# table computed from what is asked), WHOIS, Yahoo Site Explorer and Live Search result pages, Overture
-# bids, and the Alexa traffic graph (a PNG drawn from the site and period asked).
+# table computed from what is asked), WHOIS (a record, or the lookup page when no domain is asked), Yahoo
+# Site Explorer and Live Search result pages, Overture bids, and the Alexa traffic graph (a PNG drawn from
+# the site and period asked).
 import re, struct, zlib
 from sites.words import e, number, pages, related, results, words, SITES
 
 HOSTS = ["tools.example", "whois.domaintools.com", "siteexplorer.search.yahoo.com", "search.live.com",
          "uv.bidtool.overture.com", "traffic.alexa.com"]
-INPUTS = ["website", "url", "urls", "urls[0]", "keyword", "query", "queries", "user_input"]
+INPUTS = ["website", "url", "urls", "urls[0]", "keyword", "keys[1]", "query", "queries", "user_input"]
 
 
 def page(title, body):
@@ -70,8 +71,10 @@ def handle(method, path, query, headers, body):
         m = re.match(r"^/seotools/([a-z]+)/(index\.php|backlinks\.php)$", path)
         if m:
             return 200, {}, tool(m.groups(), query)
-    elif host == "whois.domaintools.com" and len(path) > 1:
-        d = re.sub(r"^/(https?:/+)?(www\.)?", "", path).split("/")[0]
+    elif host == "whois.domaintools.com":
+        d = re.sub(r"^/(https?:/+)?(www\.)?", "", path).split("/")[0] or query.get("q", "")
+        if not d:
+            return 200, {}, page("Whois Lookup", '<form action="/">Domain: <input name="q"> <input type="submit" value="Lookup"></form>')
         y = number(1996, 2006, d)
         return 200, {}, page("Whois " + d, "<pre>Domain Name: %s\nRegistrar: STAND-IN REGISTRAR INC.\nCreated: %d-%02d-%02d\n"
                              "Expires: %d-%02d-%02d\nName Server: NS1.%s\nName Server: NS2.%s</pre>"

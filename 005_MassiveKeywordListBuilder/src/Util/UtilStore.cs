@@ -213,10 +213,10 @@ namespace MassiveKeywordListBuilder.Util {
 
 		/// <summary>
 		/// The form a keyword is compared in: lower case, each run of non-word characters one
-		/// space, trimmed.
+		/// space, trimmed; a dot inside a word stays, so a host name stays a host name.
 		/// </summary>
 		public string clear_keyword(string keyword) {
-			return Regex.Replace(keyword.ToLower(), @"[^\w]+", " ").Trim();
+			return Regex.Replace(keyword.ToLower(), @"([^\w.]|(?<!\w)\.|\.(?!\w))+", " ").Trim();
 		}
 
 		public string implode(string separator, ArrayList list) {
