@@ -71,7 +71,8 @@ namespace MassiveKeywordListBuilder
 			m_nPageNumber=1;
 			m_ListView=listView1;
 			m_nPageNumber=1;
-			// Mono's preview leaves its controller on the document, by which Print would print to a preview.
+			// Mono's preview and print leave their controller on the document, by which the next print
+			// would go to a preview and the next preview to the printer: each puts back the one it found.
 			PrintController controller = m_printDoc.PrintController;
 			m_previewDlg.ShowDialog();
 			m_printDoc.PrintController = controller;
@@ -79,6 +80,7 @@ namespace MassiveKeywordListBuilder
 
 		public void Print()
 		{
+			PrintController controller = m_printDoc.PrintController;
 			if(m_printDlg.ShowDialog() == DialogResult.OK)
 			{
 				m_printDoc.DocumentName = m_strTitle1;
@@ -87,6 +89,7 @@ namespace MassiveKeywordListBuilder
 				m_ListView=listView1;
 				m_printDoc.Print();
 			}
+			m_printDoc.PrintController = controller;
 		}
 		private void OnBeginPrint(object sender, PrintEventArgs e)
 		{
