@@ -43,9 +43,11 @@ for t in $TESTS; do
   out=$(mktemp)
   # 004's and 005's tests reach the site stand-ins, so they run behind its proxy, with its throw-away home; the
   # others get a home of their own too, so a user's saved dialog settings (~/.mono, e.g. a file dialog's last
-  # folder, since deleted) don't reach them. A test that hangs is ended after 20 minutes.
-  wrap="env HOME=$(mktemp -d)"; [ "${t#004_}" = "$t" ] && [ "${t#005_}" = "$t" ] || wrap=stubs/with-stubs.sh
+  # folder, since deleted) don't reach them; it is removed when the run ends. A part's whole test run is ended
+  # 20 minutes after it began.
+  home=$(mktemp -d); wrap="env HOME=$home"; [ "${t#004_}" = "$t" ] && [ "${t#005_}" = "$t" ] || wrap=stubs/with-stubs.sh
   $wrap xvfb-run -a timeout 1200 mono "$(dirname "$dll")/xunit.console.exe" "$dll" -noshadow 2>&1 | tee "$out" || rc=1
+  rm -rf "$home"
   line=$(grep -E 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+' "$out" | tail -1)
   total=$(sed -E 's/.*Total: ([0-9]+).*/\1/' <<<"$line"); errs=$(sed -E 's/.*Errors: ([0-9]+).*/\1/' <<<"$line")
   fail=$(sed -E 's/.*Failed: ([0-9]+).*/\1/' <<<"$line"); skip=$(sed -E 's/.*Skipped: ([0-9]+).*/\1/' <<<"$line")

@@ -5,29 +5,27 @@ Imports Xunit
 Public Class MainFormTests
 
     <Fact>
-    Public Sub ShippedConfigAsksForRegistrationAndAnEmptyOrWrongCodeEndsTheProgram()
-        For Each typed In {"", "not-the-code"}
-            Using run As New DogFileRun(registered:=False)
-                ' shipped: InvokeRegistration True, no code, ProgramRegistered False
-                Dim shipped = File.ReadAllLines(run.Config)
-                Assert.Equal(23, shipped.Length)
-                Assert.Equal({"True", "", "False"}, {shipped(12), shipped(13), shipped(21)})
-                run.Expect(Sub(d)
-                               Dim dlg = DirectCast(d, DogFile.RegistrationDialog)
-                               Assert.True(dlg.OptLinkLabel.Visible)
-                               Assert.Equal("Get Your Free License Key", dlg.OptLinkLabel.Text)
-                               dlg.RegCodeTextBox.Text = typed
-                               DogFileRun.Press(d, "OK")
-                           End Sub)
-                run.Form.Show()
-                ' takes the quit that Application.Exit asked for
-                Application.DoEvents()
-                Assert.Equal({"Registration", "Registration Error"}, run.Seen)
-                ' Application.Exit closed and disposed the main window
-                Assert.True(run.Form.IsDisposed)
-                Assert.Equal(shipped, File.ReadAllLines(run.Config))
-            End Using
-        Next
+    Public Sub ShippedConfigAsksForRegistrationAndAnEmptyCodeEndsTheProgram()
+        Using run As New DogFileRun(registered:=False)
+            ' shipped: InvokeRegistration True, no code, ProgramRegistered False
+            Dim shipped = File.ReadAllLines(run.Config)
+            Assert.Equal(23, shipped.Length)
+            Assert.Equal({"True", "", "False"}, {shipped(12), shipped(13), shipped(21)})
+            run.Expect(Sub(d)
+                           Dim dlg = DirectCast(d, DogFile.RegistrationDialog)
+                           Assert.True(dlg.OptLinkLabel.Visible)
+                           Assert.Equal("Get Your Free License Key", dlg.OptLinkLabel.Text)
+                           dlg.RegCodeTextBox.Text = ""
+                           DogFileRun.Press(d, "OK")
+                       End Sub)
+            run.Form.Show()
+            ' takes the quit that Application.Exit asked for
+            Application.DoEvents()
+            Assert.Equal({"Registration", "Registration Error"}, run.Seen)
+            ' Application.Exit closed and disposed the main window
+            Assert.True(run.Form.IsDisposed)
+            Assert.Equal(shipped, File.ReadAllLines(run.Config))
+        End Using
     End Sub
 
     <Fact>

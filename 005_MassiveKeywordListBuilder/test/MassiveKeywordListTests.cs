@@ -1,5 +1,6 @@
 using System;
 using System.Collections;
+using System.Drawing.Printing;
 using System.IO;
 using System.Linq;
 using System.Net;
@@ -479,6 +480,28 @@ namespace MassiveKeywordListBuilder.Tests {
 			Assert.Equal(new object[] { "You are able to install updates now." }, shown.ToArray());
 			Assert.True(((Button)Field(update, "installB")).Enabled);
 			Assert.StartsWith("Update of program 1 from version 1.0", File.ReadAllText(file));
+		}
+
+		[Fact]
+		public void PrintPreviewShowsThePageSetInPageSetup() {
+			KNMassiveKWList form = new KNMassiveKWList();
+			IntPtr handle = form.Handle;
+			ArrayList landscape = new ArrayList();
+			// The pages of the window's one print of the list.
+			((PrintDocument)Field(Field(form, "printavto"), "m_printDoc")).PrintPage += (sender, e) => landscape.Add(e.PageSettings.Landscape);
+			// Mono's page set-up dialog is answered with landscape, and the preview closed.
+			Dialogs(delegate {
+				Call(form, "printMI_Click", Field(form, "pageSetupMI"), EventArgs.Empty);
+				Call(form, "printMI_Click", Field(form, "previewMI"), EventArgs.Empty);
+			}, open => {
+				if(open is PrintPreviewDialog) {
+					open.Close();
+				} else if(open.Text == "Page Setup") {
+					((RadioButton)open.Controls.Find("radio_landscape", true)[0]).Checked = true;
+					((Button)open.Controls.Find("button_ok", true)[0]).PerformClick();
+				}
+			});
+			Assert.Equal(new object[] { true }, landscape.ToArray());
 		}
 
 		static void WaitForClose(Form form) {

@@ -18,7 +18,7 @@ namespace MassiveKeywordListBuilder.Tests {
 			return typeof(TabPrint).GetField(name, BindingFlags.NonPublic | BindingFlags.Instance).GetValue(print);
 		}
 
-		// Fills a shown list of the given size, previews it as the main window's Print does and closes the preview.
+		// Fills a shown list of the given size, previews it as the main window's Print Preview does and closes the preview.
 		// The height of a printed row, the page's and the font's, as the last preview had them.
 		private float rowHeight;
 		private int pageHeight, fontHeight;
