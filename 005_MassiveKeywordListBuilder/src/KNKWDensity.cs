@@ -87,9 +87,9 @@ namespace MassiveKeywordListBuilder {
 			}
 
 			blinkL.Visible=false;
-			// A form opened with a URL starts the calculation at once.
+			// A form opened with a URL starts the calculation once its window exists.
 			if(url!="")
-				densityB_Click(null,null);
+				Load+=new EventHandler(densityB_Click);
 		}
 		protected override void Dispose( bool disposing ) {
 			if( disposing )
@@ -444,6 +444,7 @@ namespace MassiveKeywordListBuilder {
 				if(url.IndexOf("http://")!=0)
 					url="http://"+url;
 
+				founditems=new ArrayList();
 				string page=UtilStore.DownloadURL(url,mainform,true);
 				if(page!="") {
 					blinkL.Text="Please wait… calculating data ...";
@@ -464,7 +465,6 @@ namespace MassiveKeywordListBuilder {
 					blinkL.Text="Please wait... calculating data, phase 3...";
 					densitycalculator.getWordCounts3(serppage,missed);
 
-					founditems=new ArrayList();
 					foreach(SERPWord sw in missed.Values) {
 						if(sw.total>=densitycalculator.minok) {
 
@@ -572,8 +572,12 @@ namespace MassiveKeywordListBuilder {
 			blinkL.Visible=true;
 			blinkL.Refresh();
 
-			// The download runs on a background thread so closing the form does not wait for it.
-			thrd=new Thread(new ThreadStart(DensityThread));
+			// The download runs on a background thread so closing the form does not wait for it; the
+			// form's Closing ends the thread, and what the closed form can no longer show is left.
+			thrd=new Thread(delegate() {
+				try { DensityThread(); }
+				catch(Exception) { if(!IsDisposed && !Disposing) throw; }
+			});
 			thrd.IsBackground=true;
 			thrd.Start();
 		}

@@ -677,6 +677,7 @@ namespace MassiveKeywordListBuilder {
 			statsB.Enabled = false;
 			stopB.Enabled = true;
 			UtilStore.requests = 0;
+			UtilStore.runs++;
 			calcthrd = new Thread(start);
 			calcthrd.IsBackground = true;
 			calcthrd.Start();

@@ -230,18 +230,28 @@ namespace MassiveKeywordListBuilder.Tests {
 			}
 		}
 
+		/// <summary>
+		/// A main window whose requests pause ms after every so many, through a proxy that notes when each comes.
+		/// </summary>
+		static KNMassiveKWList DelayedForm(int every, int ms, ArrayList times, out LocalProxy proxy) {
+			KNMassiveKWList form = new KNMassiveKWList();
+			IntPtr handle = form.Handle;
+			form.setupstorage.delayFreqFactorTB = every;
+			form.setupstorage.delayFactorTB = ms;
+			proxy = new LocalProxy(url => {
+				times.Add(DateTime.Now);
+				return new WebClient().DownloadString(url);
+			});
+			UseProxy(form, proxy);
+			return form;
+		}
+
 		[Fact]
 		public void RequestsOfABuildPauseForTheSetDelayAfterTheSetNumberAndStopEndsThePause() {
 			ArrayList times = ArrayList.Synchronized(new ArrayList());
-			KNMassiveKWList form = new KNMassiveKWList();
-			IntPtr handle = form.Handle;
-			form.setupstorage.delayFreqFactorTB = 2;
-			form.setupstorage.delayFactorTB = 1000;
-			using(LocalProxy proxy = new LocalProxy(url => {
-				times.Add(DateTime.Now);
-				return new WebClient().DownloadString(url);
-			})) {
-				UseProxy(form, proxy);
+			LocalProxy proxy;
+			KNMassiveKWList form = DelayedForm(2, 1000, times, out proxy);
+			using(proxy) {
 				form.keywT.Text = "espresso machine";
 				Call(form, "buildB_Click", null, EventArgs.Empty);
 				for(int i = 0; i < 300 && times.Count < 7; i++) {
@@ -260,6 +270,43 @@ namespace MassiveKeywordListBuilder.Tests {
 				// The request waiting at Stop is not sent.
 				Thread.Sleep(1200);
 				Assert.Equal(t.Length, times.Count);
+			}
+		}
+
+		[Fact]
+		public void RequestsLeftWaitingInTheDelayByAnEndedBuildStayOutOfTheNextBuild() {
+			ArrayList times = ArrayList.Synchronized(new ArrayList());
+			LocalProxy proxy;
+			KNMassiveKWList form = DelayedForm(4, 1500, times, out proxy);
+			form.maxkeywordsCN.Value = 20;
+			using(proxy) {
+				form.keywT.Text = "espresso machine";
+				Call(form, "buildB_Click", null, EventArgs.Empty);
+				WaitForEnd(form);
+				Assert.StartsWith("Done. 20 keywords", ((Label)Field(form, "statusL")).Text);
+				for(int i = 0; i < 10; i++) {
+					Application.DoEvents();
+					Thread.Sleep(50);
+				}
+
+				int first = times.Count;
+				form.keywT.Text = "chess";
+				form.maxkeywordsCN.Value = 200;
+				Call(form, "buildB_Click", null, EventArgs.Empty);
+				// Stop while the ninth request of this build waits.
+				for(int i = 0; i < 300 && times.Count < first + 8; i++) {
+					Application.DoEvents();
+					Thread.Sleep(20);
+				}
+				Call(form, "stopB_Click", null, EventArgs.Empty);
+				WaitForEnd(form);
+				int rows = form.keywordLV.Items.Count;
+				for(int i = 0; i < 80; i++) {
+					Application.DoEvents();
+					Thread.Sleep(50);
+				}
+				Assert.Equal(rows, form.keywordLV.Items.Count);
+				Assert.DoesNotContain(form.keywordLV.Items.Cast<ListViewItem>(), x => (x.Text + x.SubItems[1].Text).Contains("espresso"));
 			}
 		}
 
@@ -413,6 +460,10 @@ namespace MassiveKeywordListBuilder.Tests {
 			density.GetType().GetField("contentMenuStr", BindingFlags.NonPublic | BindingFlags.Instance).SetValue(density, "coffee beans");
 			Call(density, "menuItem1_Click", null, EventArgs.Empty);
 			Assert.DoesNotContain("coffee beans", Words(density.keywLV));
+			// A page that is not there shows no rows, not the last page's.
+			((TextBox)Field(density, "urlT")).Text = "www.beanbox.club/nothing-here.html";
+			Assert.StartsWith("Data unavailable", (string)Dialogs(() => density.DensityThread())[0]);
+			Assert.Empty(density.keywLV.Items);
 			density.Close();
 			Assert.NotNull(new KNMassiveKWList().exlstorage.exclList["coffee beans"]);
 		}

@@ -21,6 +21,8 @@ namespace MassiveKeywordListBuilder.Calculators
 		public static int cntr = 0;
 		public static bool finishingCalc = false; 
 		private KNMassiveKWList mainform=null;
+		// The run this calculator's workers belong to (UtilStore.runs when it began).
+		private int run = 0;
 		public static Hashtable allThreads = null;
 		public static Hashtable foundKW = null;
 		public static ArrayList keywordList = new ArrayList();
@@ -38,6 +40,7 @@ namespace MassiveKeywordListBuilder.Calculators
 		}
 		public void Calculate()
 		{
+			run = UtilStore.runs;
 			threadscount = 0;
 			threadItemIndex = 0;
 			try
@@ -136,8 +139,8 @@ namespace MassiveKeywordListBuilder.Calculators
 		public void MassKWListThread()
 		{
 			// A worker exits when the shared index passes the end of the list, or when the list
-			// reaches the keyword limit.
-			while((keywordList.Count>threadItemIndex) && (decimal)keywordList.Count < mainform.maxkeywordsCN.Value )
+			// reaches the keyword limit, or when its run has ended, also when a new one has begun.
+			while(run == UtilStore.runs && UtilStore.requests >= 0 && (keywordList.Count>threadItemIndex) && (decimal)keywordList.Count < mainform.maxkeywordsCN.Value )
 			{
 				KNMassKWItem item=null;
 				lock (typeof(KNMassKWListCalculator))
@@ -153,7 +156,8 @@ namespace MassiveKeywordListBuilder.Calculators
 					DoMassKWList(item);
 				}
 			}
-			threadscount--;
+			if(run == UtilStore.runs)
+				threadscount--;
 		}
 		public void DoMassKWList(KNMassKWItem keyitem)
 		{
@@ -164,7 +168,7 @@ namespace MassiveKeywordListBuilder.Calculators
 			// The source is chosen at random for each item: 1 and 2 select the first two searches,
 			// and 0 selects Lycos.
 			long whichsearchengine = r.Next(Convert.ToInt32((DateTime.Now.Ticks)%Int32.MaxValue))%3;
-			if( (decimal)keywordList.Count > mainform.maxkeywordsCN.Value)
+			if( run != UtilStore.runs || (decimal)keywordList.Count > mainform.maxkeywordsCN.Value)
 			{
 				return;
 			}
@@ -183,6 +187,9 @@ namespace MassiveKeywordListBuilder.Calculators
 				KELycosSearch lycoscom = new KELycosSearch(mainform);
 				lycoscom.RelatedKeywords(keyitem.keyword, list);
 			}
+			// What a search of an ended run finds goes into no later run's list.
+			if(run != UtilStore.runs)
+				return;
 
 			UtilStore ustore = new UtilStore();
 			for(int j=0; j<list.Count; j++)

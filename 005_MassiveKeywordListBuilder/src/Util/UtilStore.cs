@@ -25,6 +25,11 @@ namespace MassiveKeywordListBuilder.Util {
 		/// </summary>
 		public static int requests = -1;
 
+		/// <summary>
+		/// Counts the runs started, so a request that waited into a later run is known.
+		/// </summary>
+		public static int runs = 0;
+
 		public UtilStore() {
 		}
 
@@ -64,11 +69,15 @@ namespace MassiveKeywordListBuilder.Util {
 
 		private static string Download(string url, string postdata, KNMassiveKWList mainform, bool usecookies) {
 			// Setup's connection delay: after every delayFreqFactorTB requests of a run the next one waits
-			// delayFactorTB ms, and the run's other requests wait behind it.
+			// delayFactorTB ms, and the run's other requests wait behind it. A request whose run ended, or
+			// gave way to a new run, while it waited is not made.
+			int run = runs;
 			if(mainform != null && requests >= 0)
 				lock(typeof(UtilStore)) {
 					if(requests > 0 && requests % mainform.setupstorage.delayFreqFactorTB == 0)
 						Thread.Sleep(mainform.setupstorage.delayFactorTB);
+					if(requests < 0 || run != runs)
+						return "";
 					requests++;
 				}
 			HttpWebRequest myRequest = null;
