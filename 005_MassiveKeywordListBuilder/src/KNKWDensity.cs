@@ -423,6 +423,9 @@ namespace MassiveKeywordListBuilder {
 
 		public void DensityThread() {
 
+			// The download and the counting run on this thread; each change to the window runs on
+			// the window's own thread.
+			Invoke(new MethodInvoker(delegate() {
 			keywLV.Items.Clear();
 
 			blinkL.Text="Please wait... retrieving data ...";
@@ -430,12 +433,13 @@ namespace MassiveKeywordListBuilder {
 			blinkL.Refresh();
 			Refresh();
 
-			bool sucsess=false;
-
 			densityB.Enabled=false;
 			printB.Enabled=false;
 			excludeB.Enabled=false;
 			maxwordsS.Enabled=false;
+			}));
+
+			bool sucsess=false;
 
 			try {
 
@@ -447,8 +451,10 @@ namespace MassiveKeywordListBuilder {
 				founditems=new ArrayList();
 				string page=UtilStore.DownloadURL(url,mainform,true);
 				if(page!="") {
+					Invoke(new MethodInvoker(delegate() {
 					blinkL.Text="Please wait… calculating data ...";
 					blinkL.Refresh();
+					}));
 
 					// One table collects words across all three counting phases; only words whose
 					// total reaches minok become rows.
@@ -458,11 +464,11 @@ namespace MassiveKeywordListBuilder {
 					int allwords=serppage.text.Split(" ".ToCharArray()).Length;
 					new UtilStore();
 
-					blinkL.Text="Please wait... calculating data, phase 1...";
+					Invoke(new MethodInvoker(delegate() { blinkL.Text="Please wait... calculating data, phase 1..."; }));
 					densitycalculator.getWordCounts(serppage,missed);
-					blinkL.Text="Please wait... calculating data, phase 2...";
+					Invoke(new MethodInvoker(delegate() { blinkL.Text="Please wait... calculating data, phase 2..."; }));
 					densitycalculator.getWordCounts2(serppage,missed);
-					blinkL.Text="Please wait... calculating data, phase 3...";
+					Invoke(new MethodInvoker(delegate() { blinkL.Text="Please wait... calculating data, phase 3..."; }));
 					densitycalculator.getWordCounts3(serppage,missed);
 
 					foreach(SERPWord sw in missed.Values) {
@@ -535,11 +541,14 @@ namespace MassiveKeywordListBuilder {
 				// the finally block still runs.
 				if(!(ex is ThreadAbortException)) {
 					Util.Logger.Log(ex,"78jdsfbjdsnf9");
+					Invoke(new MethodInvoker(delegate() {
 					MessageBox.Show(this,"Site or Search Engine not responding… please try again later.",KNSetupStorage.PROGRAM_NAME,MessageBoxButtons.OK,MessageBoxIcon.Error);
+					}));
 					sucsess=false;
 				}
 			}
 			finally {
+				Invoke(new MethodInvoker(delegate() {
 				maxwordsS.Enabled=true;
 				densityB.Enabled=true;
 				excludeB.Enabled=true;
@@ -559,6 +568,7 @@ namespace MassiveKeywordListBuilder {
 					else 
 						MessageBox.Show(this,"Data unavailable at this time.\n\nThis may be due to incorrect format of the URL you entered, or server is not available at current time.  Do NOT use the http:// when entering a URL.  Do include the www. when it is applicable.",KNSetupStorage.PROGRAM_NAME,MessageBoxButtons.OK,MessageBoxIcon.Information);
 				}
+				}));
 			}
 
 		}
