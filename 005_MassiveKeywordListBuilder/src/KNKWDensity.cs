@@ -87,9 +87,9 @@ namespace MassiveKeywordListBuilder {
 			}
 
 			blinkL.Visible=false;
-			// A form opened with a URL starts the calculation once its window exists.
+			// A form opened with a URL starts the calculation once its window is shown.
 			if(url!="")
-				Load+=new EventHandler(densityB_Click);
+				Shown+=new EventHandler(densityB_Click);
 		}
 		protected override void Dispose( bool disposing ) {
 			if( disposing )
