@@ -1,7 +1,9 @@
 using System;
+using System.Collections.Generic;
 using System.IO;
 using System.Linq;
 using System.Net;
+using System.Reflection;
 using System.Text.RegularExpressions;
 using System.Threading;
 using System.Windows.Forms;
@@ -9,14 +11,17 @@ using System.Xml.Linq;
 using fendenia.common;
 using flipstatpro.model.dal;
 using flipstatpro.model.entity;
+using flipstatpro.service;
 using flipstatpro.ui;
+using Newtonsoft.Json.Linq;
 using Xunit;
 
 namespace flipstatpro.Tests
 {
   /// <summary>
   /// Drives the main window as a user does: its buttons, dialogs, grid and log. Searches go to the
-  /// site stand-in (build.sh runs these tests under stubs/with-stubs.sh).
+  /// site stand-in (build.sh runs these tests under stubs/with-stubs.sh); prices the stand-in does
+  /// not serve are read by the search's own parsing.
   /// </summary>
   public class FrmAppTests : IDisposable
   {
@@ -174,6 +179,21 @@ namespace flipstatpro.Tests
       _app.Close();
       Assert.False(_app.IsDisposed);
       waitFor(() => _app.IsDisposed, 10);
+    }
+
+    [Fact]
+    public void SearchKeepsDecimalPricesOfRowsAndPageState()
+    {
+      var service = new FlippaService();
+      Func<string, object[], Listing> parse = (name, args) => (Listing)typeof(FlippaService).GetMethod(name, BindingFlags.NonPublic | BindingFlags.Instance).Invoke(service, args);
+      var row = new HtmlAgilityPack.HtmlDocument();
+      row.LoadHtml("<div><a class=\"searchResultLink\" href=\"/10001-site\"><h3 class=\"listingName\">site</h3></a><span class=\"currentPrice\">$9.99</span> <span class=\"saleProgress\">2 bids</span></div>");
+      JObject state = JObject.Parse("{id: '10002', property_name: 'site', html_url: 'https://flippa.com/10002-site', external_url: 'http://site.com', bid_count: 2, " +
+        "buy_it_now_price: 2000.75, current_price: 1234.5, established_at: '2020-01-02', page_views_per_month: 300, uniques_per_month: 200, revenue_per_month: 50, profit_per_month: 40}");
+
+      Assert.Equal(9.99, parse("parseProductFromHtml", new object[] { row.DocumentNode.FirstChild, new Dictionary<string, Listing>() }).Price);
+      Listing fromState = parse("parseProductFromJSON", new object[] { state });
+      Assert.Equal(new[] { 1234.5, 2000.75 }, new[] { fromState.Price, fromState.BinPrice });
     }
 
     [Fact]

@@ -245,20 +245,24 @@ namespace flipstatpro.service {
             }
             if(n_page_rank != null) {
               string temp = Regex.Replace(HtmlEntity.DeEntitize(n_page_rank.InnerText).Trim(), "[^\\d\\.]", "");
-              // There is no empty check here; if the text has no digits Convert throws, the inner
-              // catch logs it, and every field after this one is skipped while those already set
-              // are kept.
-              listing.PageRank = Convert.ToInt32(temp.Trim());
+              // Text with no digits, such as "n/a", leaves the rank unset.
+              if(temp.Length > 0) {
+                listing.PageRank = Convert.ToInt32(temp.Trim());
+              }
               result = true;
             }
             if(n_alexa_rank != null) {
               string temp = Regex.Replace(HtmlEntity.DeEntitize(n_alexa_rank.InnerText).Trim(), "[^\\d\\.]", "");
-              listing.AlexaRank = Convert.ToInt32(temp.Trim());
+              if(temp.Length > 0) {
+                listing.AlexaRank = Convert.ToInt32(temp.Trim());
+              }
               result = true;
             }
             if(n_semrush_keywords != null) {
               string temp = Regex.Replace(HtmlEntity.DeEntitize(n_semrush_keywords.InnerText).Trim(), "[^\\d\\.]", "");
-              listing.SemrushKeywords = Convert.ToInt32(temp.Trim());
+              if(temp.Length > 0) {
+                listing.SemrushKeywords = Convert.ToInt32(temp.Trim());
+              }
               result = true;
             }
             if(n_content_unique != null) {
@@ -413,7 +417,7 @@ namespace flipstatpro.service {
           string n_price_raw = Regex.Replace(HtmlEntity.DeEntitize(n_price.InnerText).Trim(), "[^\\d\\.]", "").Trim();
           // Price is set only when the cleaned text passes this pattern; otherwise the value from
           // JSON, if any, stays.
-          if(Regex.Match(n_price_raw, "^\\d+(\\d+.\\d+)?$").Success) {
+          if(Regex.Match(n_price_raw, "^\\d+(\\.\\d+)?$").Success) {
             result.Price       = Convert.ToDouble(n_price_raw);
           }
 
@@ -432,7 +436,7 @@ namespace flipstatpro.service {
           // read from HTML only for rows that were matched to JSON data.
           if(result.IsBuyNow && n_bin_score != null) {
             string n_bin_raw = Regex.Replace(HtmlEntity.DeEntitize(n_bin_score.InnerText).Trim(), "[^\\d\\.]", "").Trim();
-            if(Regex.Match(n_bin_raw, "^\\d+(\\d+.\\d+)?$").Success) {
+            if(Regex.Match(n_bin_raw, "^\\d+(\\.\\d+)?$").Success) {
               result.BinPrice = Convert.ToDouble(n_bin_raw);
             }
           }
@@ -478,9 +482,9 @@ namespace flipstatpro.service {
         // An empty string value means no buy-now price, so BinPrice is left unset.
         result.IsBuyNow = productJSON["buy_it_now_price"].ToString().Length > 0;
         if(result.IsBuyNow) {
-          result.BinPrice = productJSON["buy_it_now_price"].Value<int>();
+          result.BinPrice = productJSON["buy_it_now_price"].Value<double>();
         }
-        result.Price = productJSON["current_price"].Value<int>();
+        result.Price = productJSON["current_price"].Value<double>();
 
         if(productJSON["established_at"].ToString().Length > 0) {
           DateTime dt_established = Convert.ToDateTime(HtmlEntity.DeEntitize(productJSON["established_at"].Value<string>()).Trim());
@@ -540,14 +544,17 @@ namespace flipstatpro.service {
             JObject productJSON = datas[i] as JObject;
             Listing listing = parseProductFromJSON(productJSON);
             if (listing != null) {
-              // Dictionary.Add throws on a repeated id; the empty catch below then returns only
-              // the listings added before it.
+              // Dictionary.Add throws on a repeated id; the catch below then logs it and returns
+              // only the listings added before it.
               result.Add(listing.Id, listing);
             }
           }
         }
       }
-      catch(Exception) {
+      catch(Exception e) {
+        if(LoggerCallback != null) {
+          LoggerCallback("Error in parseJSONProducts: " + e.Message);
+        }
       }
       return result;
     }

@@ -42,6 +42,8 @@ namespace flipstatpro.ui
             _timer.Interval = 2000;
             _timer.Tick += timer_Tick;
             _timer.Start();
+            // The timer is not one of the form's components, so it is released with the form.
+            Disposed += delegate { _timer.Dispose(); };
         }
         #endregion
         
