@@ -47,10 +47,11 @@ Public Class AddDogDialog
 
         If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Try
-                ' File.Copy without overwrite fails if the target exists, so any same-named image
-                ' is deleted first. File.Delete does not fail when the file is missing.
-                System.IO.File.Delete(ImagePath + IO.Path.GetFileName(OpenFileDialog1.FileName))
-                System.IO.File.Copy(OpenFileDialog1.FileName, ImagePath + IO.Path.GetFileName(OpenFileDialog1.FileName))
+                ' The copy replaces any same-named image. A picture chosen from the images folder
+                ' is there already and is not copied onto itself.
+                If OpenFileDialog1.FileName <> ImagePath + IO.Path.GetFileName(OpenFileDialog1.FileName) Then
+                    System.IO.File.Copy(OpenFileDialog1.FileName, ImagePath + IO.Path.GetFileName(OpenFileDialog1.FileName), True)
+                End If
                 ' The box is filled only after the copy succeeds.
                 PicFileTextBox.Text = OpenFileDialog1.FileName
             Catch ex As Exception

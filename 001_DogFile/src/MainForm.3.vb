@@ -209,11 +209,11 @@ Partial Public Class MainForm
 
         If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
             Try
-                ' if there was a picture file for the dog delete it           
-                Delete(ImagePath & System.IO.Path.GetFileName(OpenFileDialog1.FileName))
-
-                ' overwrite the image from the selected file
-                System.IO.File.Copy(OpenFileDialog1.FileName, ImagePath & System.IO.Path.GetFileName(OpenFileDialog1.FileName))
+                ' overwrite any same-named image with the selected file, unless it was chosen from
+                ' ImagePath itself; the dog's old picture file stays, as on deleting a dog
+                If OpenFileDialog1.FileName <> ImagePath & System.IO.Path.GetFileName(OpenFileDialog1.FileName) Then
+                    System.IO.File.Copy(OpenFileDialog1.FileName, ImagePath & System.IO.Path.GetFileName(OpenFileDialog1.FileName), True)
+                End If
 
                 ' change the index file
                 DeleteIndexEntry(DogName)
@@ -373,8 +373,8 @@ Partial Public Class MainForm
         Dim i As Integer
         i = 0
         ' DateArray holds 101 keys, so MedRecordCount must not exceed 101. Keys and records are
-        ' sorted as pairs, so key i must come from record i. Array.Sort is not stable, so records
-        ' with the same date may swap places.
+        ' sorted as pairs, so key i must come from record i. Each key ends in 999 - i, so records
+        ' with the same date keep their order through the sort and the reverse.
         Dim DateArray(100) As Object
         Dim MedDataArray() As Object
 
@@ -385,7 +385,7 @@ Partial Public Class MainForm
             ' chronological: "dd/mm/yyyy" becomes "yyyymmdd".
             DateArray(i) = DogMedArray(i).Substring(0, 10)
             ' Convert what we have to a proper sort format
-            DateArray(i) = DateArray(i).Substring(6, 4) & DateArray(i).Substring(3, 2) & DateArray(i).Substring(0, 2)
+            DateArray(i) = DateArray(i).Substring(6, 4) & DateArray(i).Substring(3, 2) & DateArray(i).Substring(0, 2) & Format(999 - i, "000")
             i = i + 1
         End While
 

@@ -306,13 +306,15 @@ Partial Public Class MainForm
             SortArray(i) = (DogTrainArray(i).Substring(0, 10))
             ' The date is taken as the first ten characters, with day at 0, month at 3 and year at
             ' 6, and rebuilt as yyyymmdd. A fixed-width yyyymmdd key sorts as text in date order,
-            ' e.g. "dd/mm/yyyy" becomes "yyyymmdd".
-            SortArray(i) = (SortArray(i)).Substring(6, 4) & (SortArray(i)).Substring(3, 2) & (SortArray(i)).Substring(0, 2)
+            ' e.g. "dd/mm/yyyy" becomes "yyyymmdd". 999 - i follows it, so records of one date
+            ' sort in reverse of their order here.
+            SortArray(i) = (SortArray(i)).Substring(6, 4) & (SortArray(i)).Substring(3, 2) & (SortArray(i)).Substring(0, 2) & Format(999 - i, "000")
             i += 1
         End While
 
         ' Sorts DogTrainArray by the matching keys over indices 0 to TrainRecordCount - 1, then
-        ' reverses that range so the newest record sits at index 0.
+        ' reverses that range so the newest record sits at index 0 and records of one date keep
+        ' their order, so paging shows each once.
         Array.Sort(SortArray, DogTrainArray, 0, TrainRecordCount)
         Array.Reverse(DogTrainArray, 0, TrainRecordCount)
 

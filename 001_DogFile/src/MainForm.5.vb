@@ -481,6 +481,13 @@ Partial Public Class MainForm
         If AddDogDialog.ShowDialog() = DialogResult.OK Then
             If AddDogDialog.AddError = False Then
                 If AddDogDialog.NameTextBox.Text <> "" Then
+                    ' The outgoing dog's screen contents are saved first, as on selecting a dog.
+                    If CurrentDog <> "" Then
+                        UpdateDetailRecord()
+                        UpdateMedicalRecords()
+                        UpdateTrainingRecords()
+                        WriteDataFile(CurrentDog)
+                    End If
                     CurrentDog = AddDogDialog.NameTextBox.Text
                     If AddDogDialog.PicFileTextBox.Text <> "" Then
                         ' Only the chosen picture's file name is used, joined to ImagePath, so the

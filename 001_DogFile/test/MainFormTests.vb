@@ -80,7 +80,7 @@ Public Class MainFormTests
     End Sub
 
     <Fact>
-    Public Sub DetailsEditedOnBothPagesAreSavedAndReadBackPerDog()
+    Public Sub DetailsEditedOnBothPagesAreSavedOnSwitchingOrAddingDogsAndReadBackPerDog()
         Using run As New DogFileRun()
             run.Start("Rex", "Spot")
             Dim f = run.Form
@@ -95,6 +95,9 @@ Public Class MainFormTests
             Assert.Equal({"Jane", "Kibble", "555 0101"}, {spot(1), spot(14), spot(25)})
             f.DogSelectComboBox.SelectedItem = "Spot"
             Assert.Equal({"Jane", "Kibble", "555 0101"}, {f.DInput2.Text, f.DInput15.Text, f.DInput27.Text})
+            f.DInput11.Text = "Collie"
+            run.AddDog("Max")
+            Assert.Equal("Collie", File.ReadAllLines(run.Data("Spot.dat"))(10))
             Assert.Empty(run.Seen.Except({"Add Dog Dialog"}))
         End Using
     End Sub
@@ -200,6 +203,42 @@ Public Class MainFormTests
                 Assert.Equal(New Drawing.Size(30, 40), again.Form.DogPictureBox.BackgroundImage.Size)
                 Assert.Empty(again.Seen)
             End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RecordsOfOneDateAreEachShownOnceAcrossPages()
+        Using run As New DogFileRun()
+            ReportTests.Rex(run, {"19/12/2026|Dr One|~|~", "18/12/2026|Dr Two|~|~", "17/12/2026|Dr A|~|~", "17/12/2026|Dr B|~|~"},
+                            {"19/12/2026|1 min|~|None", "18/12/2026|2 min|~|None", "17/12/2026|A min|~|None", "17/12/2026|B min|~|None"})
+            Dim f = run.Form
+            ' the third record of the first page, then the first of the second
+            f.MedButton.PerformClick()
+            Dim shown As New List(Of String) From {f.MedVetTextBox3.Text}
+            f.MedNextButton.PerformClick()
+            shown.Add(f.MedVetTextBox1.Text)
+            f.TrainButton.PerformClick()
+            shown.Add(f.TrainSessionTextBox3.Text)
+            f.TrainNextButton.PerformClick()
+            shown.Add(f.TrainSessionTextBox1.Text)
+            Assert.Equal({"Dr A", "Dr B", "A min", "B min"}, shown)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub APictureChosenFromTheImagesFolderIsKeptAndShown()
+        Using run As New DogFileRun()
+            run.Start()
+            Dim spot = run.Picture(Path.Combine("images", "spot.jpg"), 40, 30)
+            run.AddDog("Spot", spot)
+            Assert.Equal(New Drawing.Size(40, 30), run.Form.DogPictureBox.BackgroundImage.Size)
+            Dim rex = run.Picture(Path.Combine("images", "rex.jpg"), 30, 40)
+            run.Expect(Sub(d) DogFileRun.PickFile(d, rex))
+            run.Form.ChangePictureButton.PerformClick()
+            Assert.Equal(New Drawing.Size(30, 40), run.Form.DogPictureBox.BackgroundImage.Size)
+            Assert.True(File.Exists(spot) AndAlso File.Exists(rex))
+            Assert.Equal({"Spot|rex.jpg"}, File.ReadAllLines(run.Data("index.dat")).Where(Function(l) l <> ""))
+            Assert.Equal({"Add Dog Dialog", "Browse", "Browse"}, run.Seen)
         End Using
     End Sub
 

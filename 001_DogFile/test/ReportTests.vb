@@ -60,7 +60,7 @@ Public Class ReportTests
     End Function
 
     ''' <summary>Rex, with the given medical and training record lines, as the program writes them.</summary>
-    Private Shared Sub Rex(run As DogFileRun, med As IEnumerable(Of String), train As IEnumerable(Of String))
+    Friend Shared Sub Rex(run As DogFileRun, med As IEnumerable(Of String), train As IEnumerable(Of String))
         File.WriteAllText(run.Data("index.dat"), "Rex|None" & vbCrLf)
         File.WriteAllLines(run.Data("Rex.dat"), {"Rex"}.Concat(Enumerable.Repeat("No Entry", 25)).Concat({"[MED]"}).Concat(med).Concat({"[TRAIN]"}).Concat(train))
         File.WriteAllText(run.Data("RexNotes.dat"), "")
