@@ -105,9 +105,13 @@ class Proxy(http.server.BaseHTTPRequestHandler):
         self.send_response(status)
         headers = dict(headers)
         headers.setdefault("Content-Type", "text/html; charset=utf-8")
+        # A length of None sends none: the body then ends with the connection.
+        headers.setdefault("Content-Length", str(len(body)))
+        if headers["Content-Length"] is None:
+            del headers["Content-Length"]
+            headers["Connection"] = "close"
         for k, v in headers.items():
             self.send_header(k, v)
-        self.send_header("Content-Length", str(len(body)))
         self.end_headers()
         if self.command != "HEAD":
             self.wfile.write(body)

@@ -444,7 +444,7 @@ namespace MassiveKeywordListBuilder {
 			try {
 
 				// get URL
-				string url=urlT.Text.Trim();
+				string url=((string)Invoke(new Func<string>(delegate() { return urlT.Text; }))).Trim();
 				if(url.IndexOf("http://")!=0)
 					url="http://"+url;
 

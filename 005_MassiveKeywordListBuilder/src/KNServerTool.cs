@@ -232,9 +232,9 @@ namespace MassiveKeywordListBuilder
 			if (tool == TOOL_View_URLs_MSN_Back_Links) {
 				UtilStore store = new UtilStore();
 				System.Collections.Hashtable host_list = store.ParseURL(mainform.contentMenuStr);
-				// If ParseURL yields an empty host, the raw selection is used as the host for the
-				// -site: exclusion.
-				if (host_list["host"].ToString() == "" && url.IndexOf("/") < 0)
+				// If ParseURL yields an empty host, the raw selection without a path is used as the
+				// host for the -site: exclusion.
+				if (host_list["host"].ToString() == "" && mainform.contentMenuStr.IndexOf("/") < 0)
 						host_list["host"] = mainform.contentMenuStr;
 				this.Text = "View URL's MSN Back Links";
 				String host = mainform.contentMenuStr.Replace("http://","");
@@ -291,9 +291,10 @@ namespace MassiveKeywordListBuilder
 			// Cleared before navigation starts so that only errors from this load count.
 			loaderror = false;
 			Thread loadThread = new Thread(new ThreadStart(this.loadBrow));
-			// A background thread does not keep the process alive after the window closes.
+			// A background thread does not keep the process alive after the window closes. It starts
+			// once the window and its browser exist, and navigates on the window's own thread.
 			loadThread.IsBackground = true;
-			loadThread.Start();
+			Shown += delegate { loadThread.Start(); };
 		}
 		//*************************************************
 		//dispose:   Override.
@@ -464,7 +465,7 @@ namespace MassiveKeywordListBuilder
 			Object m1 = url;
 			Object m2 = "";
 			Object m3 = 0;
-			toolBROW.Navigate2(ref m1, ref m3, ref m3, ref m2, ref m2);
+			Invoke(new MethodInvoker(delegate() { toolBROW.Navigate2(ref m1, ref m3, ref m3, ref m2, ref m2); }));
                     
 		}
 		private void toolBROW_DownloadComplete(object sender, System.EventArgs e)

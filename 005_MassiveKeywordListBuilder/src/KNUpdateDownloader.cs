@@ -41,7 +41,8 @@ namespace MassiveKeywordListBuilder
 
 			thrd= new Thread (new ThreadStart( DoDownload));	
 			thrd.IsBackground=true;
-			thrd.Start();
+			// The download starts once the window exists, as it shows its progress there.
+			Shown+=delegate { thrd.Start(); };
 		}
 
 		protected override void Dispose( bool disposing )
@@ -128,6 +129,7 @@ namespace MassiveKeywordListBuilder
 		{
 			Stream dataStream=null;
 			FileStream fileStream=null;
+			HttpWebResponse myResponse=null;
 			try 
 			{
 				
@@ -143,10 +145,11 @@ namespace MassiveKeywordListBuilder
 				myRequest.UserAgent = "Mozilla/5.0 (Windows; U; Windows NT 5.1; en-US; rv:1.8.0.6) Gecko/20060728 Firefox/1.5.0.6";
 				myRequest.Accept = "text/xml,application/xml,application/xhtml+xml,text/html;q=0.9,text/plain;q=0.8,image/png,*/*;q=0.5";
 				myRequest.Headers.Add("Accept-Encoding: gzip,deflate");
+				myRequest.AutomaticDecompression = DecompressionMethods.GZip | DecompressionMethods.Deflate;
 				myRequest.Headers.Add("Accept-Language: en-us,en;q=0.5");
 
 				// Execute the request
-				HttpWebResponse myResponse = (HttpWebResponse)myRequest.GetResponse();
+				myResponse = (HttpWebResponse)myRequest.GetResponse();
 
 				Encoding enc = Encoding.Default;
 				if (myResponse.CharacterSet != "")
@@ -183,7 +186,9 @@ namespace MassiveKeywordListBuilder
 				int done = 0;
 				byte[] buffer = new byte[1024];
 
-				while(done < size) 
+				// The file is read to its end: a server may give no length (-1), and a compressed
+				// answer's length is not that of the file.
+				while(block>0) 
 				{
 					block = dataStream.Read(buffer, 0, buffer.Length);
 					if (block<=0)
@@ -192,11 +197,13 @@ namespace MassiveKeywordListBuilder
 					done = done + block; 
 					int pr=0;
 					if (size>0)
-						pr=Convert.ToInt32(Convert.ToDouble(done*100)/size);
+						pr=Convert.ToInt32(Convert.ToDouble(done)*100/size);
 					if (pr>100)
 						pr=100;
-					prB.Value=pr;
+					// The window is changed on its own thread.
+					Invoke(new MethodInvoker(delegate() { prB.Value=pr; }));
 				}
+				Invoke(new MethodInvoker(delegate() {
 				prB.Value=100;
 				if(fileStream.Length>0)
 				{
@@ -210,15 +217,22 @@ namespace MassiveKeywordListBuilder
 				}
 
 				stopB.Enabled=false;
+				}));
 			}
 			catch (Exception ex)
 			{
+				// Stop and closing the window end this thread; that is not an error.
+				if (!(ex is ThreadAbortException))
+				Invoke(new MethodInvoker(delegate() {
 				MessageBox.Show("Error Message: "+ex.Message, KNSetupStorage.PROGRAM_NAME, MessageBoxButtons.OK, MessageBoxIcon.Error);
                 Logger.Log(ex," URL="+url.Split('?')[0],"117djgvnfdkgfd56");	
 				this.Close();
+				}));
 			}
 			finally
 			{
+				if (myResponse!=null)
+					myResponse.Close();
 				if (dataStream!=null)
 					dataStream.Close();
 				if (fileStream!=null)

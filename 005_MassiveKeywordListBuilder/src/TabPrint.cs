@@ -94,7 +94,7 @@ namespace MassiveKeywordListBuilder
 		private void OnBeginPrint(object sender, PrintEventArgs e)
 		{
 			// Column widths are recomputed at the start of each print or preview, so the current
-			// column sizes are used.
+			// column sizes are used; each starts again from the first list and its title.
 			PreparePrint();
 		}
 
@@ -347,6 +347,7 @@ namespace MassiveKeywordListBuilder
 				m_nStartCol = 0;
 			}
 			brushGray.Dispose();
+			fontTitle.Dispose();
             
 		}
 		#endregion
@@ -366,6 +367,8 @@ namespace MassiveKeywordListBuilder
 				m_fStatsWidth = 0;
 				m_arColsWidth = new float[listView1.Columns.Count];
 				secondprint=false;
+				m_ListView=listView1;
+				m_strTitle=m_strTitle1;
 
 				for (int i=0; i<listView1.Columns.Count; i++)
 				{

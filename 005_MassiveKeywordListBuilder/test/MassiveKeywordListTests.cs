@@ -402,7 +402,14 @@ namespace MassiveKeywordListBuilder.Tests {
 			KNMassiveKWList form = new KNMassiveKWList();
 			form.setupstorage.adw_login = "tester@example.com";
 			form.setupstorage.adw_pwd = "standin-secret";
-			new Calculators.KNExpertAnalysisCalculator(form).AdwordsInfoSearch("garden\ncold brew");
+			// A machine whose numbers take a decimal comma reads the costs the same.
+			System.Globalization.CultureInfo culture = Thread.CurrentThread.CurrentCulture;
+			Thread.CurrentThread.CurrentCulture = new System.Globalization.CultureInfo("de-DE");
+			try {
+				new Calculators.KNExpertAnalysisCalculator(form).AdwordsInfoSearch("garden\ncold brew");
+			} finally {
+				Thread.CurrentThread.CurrentCulture = culture;
+			}
 			Assert.Equal("", form.setupstorage.free_adw_id);
 			string page = UtilStore.Download_HTTPS_URL("https://adwords.google.com/select/main?cmd=TrafficEstimatorSandbox&keywords=garden%0acold+brew&language=en", form, true);
 			System.Text.RegularExpressions.MatchCollection rows = System.Text.RegularExpressions.Regex.Matches(page,
@@ -466,6 +473,13 @@ namespace MassiveKeywordListBuilder.Tests {
 			Assert.Empty(density.keywLV.Items);
 			density.Close();
 			Assert.NotNull(new KNMassiveKWList().exlstorage.exclList["coffee beans"]);
+
+			// Each part of a page counts a word as a whole word, as the whole page does, not inside longer words.
+			Calculators.SERPDensityCalculator calculator = new Calculators.SERPDensityCalculator(form);
+			Hashtable counts = new Hashtable();
+			calculator.getWordCounts(calculator.parsePage("<html><head><title>Brew</title></head><body>brew brewing brew</body></html>", "", true), counts);
+			SERPWord brew = (SERPWord)counts["brew"];
+			Assert.Equal(new[] { 2, 1, 3 }, new[] { brew.body, brew.title, brew.total });
 		}
 
 		static string Shown(Form form, string browser) {
@@ -523,6 +537,7 @@ namespace MassiveKeywordListBuilder.Tests {
 			File.Delete(file);
 			KNUpdateDownloader update = new KNUpdateDownloader(form);
 			ArrayList shown = Dialogs(delegate {
+				update.Show();
 				for(int i = 0; i < 100 && ((Button)Field(update, "stopB")).Enabled; i++) {
 					Application.DoEvents();
 					Thread.Sleep(50);

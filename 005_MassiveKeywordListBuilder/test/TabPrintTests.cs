@@ -122,13 +122,23 @@ namespace MassiveKeywordListBuilder.Tests {
 			form.Controls.Add(list);
 			for(int c = 0; c < 4; c++) list.Columns.Add("Column " + c, 96, HorizontalAlignment.Left);
 			list.Items.Add(new ListViewItem(new string[] { "keyword", "1", "2", "3" }));
+			// A second list of one column follows on its own page.
+			ListView sites = new ListView();
+			sites.View = View.Details;
+			form.Controls.Add(sites);
+			sites.Columns.Add("Site", 96, HorizontalAlignment.Left);
+			sites.Items.Add("www.example.com");
 			form.Show();
 			TabPrint print = new TabPrint();
 			print.listView1 = list;
+			print.listView2 = sites;
 			print.Font = form.Font;
 			// The pages are kept as pictures of a hundredth of an inch a pixel instead of going to the printer.
 			PreviewPrintController pages = new PreviewPrintController();
-			((PrintDocument)Field(print, "m_printDoc")).PrintController = pages;
+			PrintDocument doc = (PrintDocument)Field(print, "m_printDoc");
+			doc.PrintController = pages;
+			ArrayList printed = new ArrayList();
+			doc.PrintPage += delegate { printed.Add(Field(print, "m_ListView")); };
 			// The print dialog is answered OK.
 			Timer ok = new Timer();
 			ok.Tick += delegate {
@@ -138,7 +148,10 @@ namespace MassiveKeywordListBuilder.Tests {
 			ok.Start();
 			print.Print();
 			ok.Dispose();
+			// A print started from the preview's Print button prints the same document again, from the first list.
+			doc.Print();
 			form.Dispose();
+			Assert.Equal(new object[] { list, sites, list, sites }, printed.ToArray());
 
 			// The header row's gray, below the title, runs from the left margin over four columns of an inch each.
 			Bitmap page = (Bitmap)pages.GetPreviewPageInfo()[0].Image;

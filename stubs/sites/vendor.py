@@ -2,8 +2,8 @@
 # counters and the shared AdWords account are plain stand-ins, answered as XML whose values are Base64.
 # The registration server always refuses: getregistration.php answers "0" to registration and to the
 # check. A licence request (index.php?p=register&action=insert) with an e-mail and a name answers OK;
-# getupdate.php answers a small file.
-import base64, collections
+# getupdate.php answers a small file with no length, compressed when asked, as a script's download may.
+import base64, collections, gzip
 from sites.words import e, lines
 
 HOSTS = ["elrotor.example"]
@@ -52,5 +52,8 @@ def handle(method, path, query, headers, body):
                          ' <input type="submit" value="Send me a licence"></form></body></html>' % e(query.get("RE_program", "")))
     if name == "getupdate.php":
         data = ("Update of program %s from version %s (stand-in file).\r\n" % (query.get("programID", ""), query.get("RE_version", ""))).encode()
-        return 200, {"Content-Type": "application/octet-stream", "Content-Disposition": "attachment; filename=update.exe"}, data
+        out = {"Content-Type": "application/octet-stream", "Content-Disposition": "attachment; filename=update.exe", "Content-Length": None}
+        if "gzip" in headers.get("Accept-Encoding", ""):
+            data, out["Content-Encoding"] = gzip.compress(data), "gzip"
+        return 200, out, data
     return 404, {}, "Not found"

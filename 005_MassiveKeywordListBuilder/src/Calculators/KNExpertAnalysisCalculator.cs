@@ -149,11 +149,11 @@ namespace MassiveKeywordListBuilder.Calculators
 								// Parts of 6 or more characters are skipped and count as 0.
 								if(cpcs.Length>0 && cpcs[0]!="" && cpcs[0].Length<6)
 								{
-									dcpc = Convert.ToDouble(cpcs[0]);
+									dcpc = Convert.ToDouble(cpcs[0], System.Globalization.CultureInfo.InvariantCulture);
 								}
 								if(cpcs.Length>1 && cpcs[1]!="" && cpcs[1].Length<6)
 								{
-									dcpc = (dcpc+Convert.ToDouble(cpcs[1]))/2;
+									dcpc = (dcpc+Convert.ToDouble(cpcs[1], System.Globalization.CultureInfo.InvariantCulture))/2;
 								}
 								item.cpc = dcpc;
 							}

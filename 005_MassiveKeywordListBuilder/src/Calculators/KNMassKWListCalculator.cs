@@ -133,7 +133,7 @@ namespace MassiveKeywordListBuilder.Calculators
 			// Registered before it starts, so a Stop that aborts this run between the two finds it too.
 			allThreads[newthread.GetHashCode()]=newthread;
 			newthread.Start();
-			threadscount ++;
+			Interlocked.Increment(ref threadscount);
 			return newthread;
 		}
 		public void MassKWListThread()
@@ -157,7 +157,7 @@ namespace MassiveKeywordListBuilder.Calculators
 				}
 			}
 			if(run == UtilStore.runs)
-				threadscount--;
+				Interlocked.Decrement(ref threadscount);
 		}
 		public void DoMassKWList(KNMassKWItem keyitem)
 		{

@@ -230,7 +230,7 @@ namespace MassiveKeywordListBuilder.Calculators
 			// Registered before it starts, so a Stop that aborts this run between the two finds it too.
 			allThreads[newthread.GetHashCode()]=newthread;
 			newthread.Start();
-			threadscount ++;
+			Interlocked.Increment(ref threadscount);
 			return newthread;
 		}
 		public void MetaKWThread()
@@ -249,7 +249,7 @@ namespace MassiveKeywordListBuilder.Calculators
 					DoMetaKW(url);
 				}
 			}
-			threadscount--;
+			Interlocked.Decrement(ref threadscount);
 		}
 		public void DoMetaKW(string url)
 		{

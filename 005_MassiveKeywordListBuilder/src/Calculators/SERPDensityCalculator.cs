@@ -215,8 +215,8 @@ namespace MassiveKeywordListBuilder.Calculators
             {
                 String c = words_array[i].ToString(); //current
 
-                // Spaces around both strings make this a whole-word count; the per-section counts
-                // below have no such padding and also count the word inside longer words.
+                // Spaces around both strings make this a whole-word count, as are the per-section
+                // counts below.
                 int nr = store.StrCount(" " + page.text + " ", " " + c + " ");
                 if ((nr >= minok) &&  (c.Length >= minlength))
                 {
@@ -229,15 +229,15 @@ namespace MassiveKeywordListBuilder.Calculators
                     word1.word = c;
                     word1.found = nr;
 
-                    word1.body = store.StrCount(page.body, c);
-                    word1.title = store.StrCount(page.title, c);
-                    word1.a = store.StrCount(page.a, c);
-                    word1.b = store.StrCount(page.b, c);
-                    word1.h1 = store.StrCount(page.h1, c);
-                    word1.h2 = store.StrCount(page.h2, c);
-                    word1.h345 = store.StrCount(page.h345, c);
-                    word1.description = store.StrCount(page.description, c);
-                    word1.keywords = store.StrCount(page.keywords, c);
+                    word1.body = store.StrCount(" " + page.body + " ", " " + c + " ");
+                    word1.title = store.StrCount(" " + page.title + " ", " " + c + " ");
+                    word1.a = store.StrCount(" " + page.a + " ", " " + c + " ");
+                    word1.b = store.StrCount(" " + page.b + " ", " " + c + " ");
+                    word1.h1 = store.StrCount(" " + page.h1 + " ", " " + c + " ");
+                    word1.h2 = store.StrCount(" " + page.h2 + " ", " " + c + " ");
+                    word1.h345 = store.StrCount(" " + page.h345 + " ", " " + c + " ");
+                    word1.description = store.StrCount(" " + page.description + " ", " " + c + " ");
+                    word1.keywords = store.StrCount(" " + page.keywords + " ", " " + c + " ");
 
                     // total excludes links, bold and headings, which are kept only as separate
                     // counts.
@@ -299,15 +299,15 @@ namespace MassiveKeywordListBuilder.Calculators
                         word1.word = c;
                         word1.found = nr;
 
-                        word1.body = store.StrCount(page.body, c);
-                        word1.title = store.StrCount(page.title, c);
-                        word1.a = store.StrCount(page.a, c);
-                        word1.b = store.StrCount(page.b, c);
-                        word1.h1 = store.StrCount(page.h1, c);
-                        word1.h2 = store.StrCount(page.h2, c);
-                        word1.h345 = store.StrCount(page.h345, c);
-                        word1.description = store.StrCount(page.description, c);
-                        word1.keywords = store.StrCount(page.keywords, c);
+                        word1.body = store.StrCount(" " + page.body + " ", " " + c + " ");
+                        word1.title = store.StrCount(" " + page.title + " ", " " + c + " ");
+                        word1.a = store.StrCount(" " + page.a + " ", " " + c + " ");
+                        word1.b = store.StrCount(" " + page.b + " ", " " + c + " ");
+                        word1.h1 = store.StrCount(" " + page.h1 + " ", " " + c + " ");
+                        word1.h2 = store.StrCount(" " + page.h2 + " ", " " + c + " ");
+                        word1.h345 = store.StrCount(" " + page.h345 + " ", " " + c + " ");
+                        word1.description = store.StrCount(" " + page.description + " ", " " + c + " ");
+                        word1.keywords = store.StrCount(" " + page.keywords + " ", " " + c + " ");
 
                         word1.total = word1.body + word1.description + word1.title + word1.keywords;
 
@@ -369,15 +369,15 @@ namespace MassiveKeywordListBuilder.Calculators
                         word1.word = c;
                         word1.found = nr;
 
-                        word1.body = store.StrCount(page.body, c);
-                        word1.title = store.StrCount(page.title, c);
-                        word1.a = store.StrCount(page.a, c);
-                        word1.b = store.StrCount(page.b, c);
-                        word1.h1 = store.StrCount(page.h1, c);
-                        word1.h2 = store.StrCount(page.h2, c);
-                        word1.h345 = store.StrCount(page.h345, c);
-                        word1.description = store.StrCount(page.description, c);
-                        word1.keywords = store.StrCount(page.keywords, c);
+                        word1.body = store.StrCount(" " + page.body + " ", " " + c + " ");
+                        word1.title = store.StrCount(" " + page.title + " ", " " + c + " ");
+                        word1.a = store.StrCount(" " + page.a + " ", " " + c + " ");
+                        word1.b = store.StrCount(" " + page.b + " ", " " + c + " ");
+                        word1.h1 = store.StrCount(" " + page.h1 + " ", " " + c + " ");
+                        word1.h2 = store.StrCount(" " + page.h2 + " ", " " + c + " ");
+                        word1.h345 = store.StrCount(" " + page.h345 + " ", " " + c + " ");
+                        word1.description = store.StrCount(" " + page.description + " ", " " + c + " ");
+                        word1.keywords = store.StrCount(" " + page.keywords + " ", " " + c + " ");
 
                         word1.total = word1.body + word1.description + word1.title + word1.keywords;
 

@@ -13,7 +13,7 @@ namespace MassiveKeywordListBuilder.Util {
 
 		/// <summary>
 		/// Writes every public field of obj under a section named after its type; string arrays are
-		/// stored as name0, name1, … and null slots are skipped.
+		/// stored as name0, name1, … and null slots and fields are stored empty.
 		/// </summary>
 		public void IniSerialize(object obj, string filename) {
 			try {
@@ -24,16 +24,13 @@ namespace MassiveKeywordListBuilder.Util {
 				FieldInfo[] fields = obj.GetType().GetFields();
 				for(int i = 0; i < fields.Length; i++) {
 					if(fields[i].FieldType.ToString().IndexOf("System.String[]") == 0) {
-						string[] arr = (string[])fields[i].GetValue(obj);
+						string[] arr = (string[])fields[i].GetValue(obj) ?? new string[0];
 						for(int k = 0; k < arr.Length; k++) {
-							if(arr[k] != null) {
-								iniFile.IniWriteValue(obj.GetType().Name.ToString(), fields[i].Name.ToString() + k.ToString(), arr[k]);
-							}
+							// A null slot is written empty, so what an earlier save left there is not read back.
+							iniFile.IniWriteValue(obj.GetType().Name.ToString(), fields[i].Name.ToString() + k.ToString(), arr[k] ?? "");
 						}
 					} else {
-						// A null field throws here, and the catch below ends the whole write early
-						// after logging.
-						iniFile.IniWriteValue(obj.GetType().Name.ToString(), fields[i].Name, fields[i].GetValue(obj).ToString());
+						iniFile.IniWriteValue(obj.GetType().Name.ToString(), fields[i].Name, Convert.ToString(fields[i].GetValue(obj)));
 					}
 				}
 
