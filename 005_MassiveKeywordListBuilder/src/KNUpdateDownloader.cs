@@ -223,11 +223,13 @@ namespace MassiveKeywordListBuilder
 			{
 				// Stop and closing the window end this thread; that is not an error.
 				if (!(ex is ThreadAbortException))
+				{
 				Invoke(new MethodInvoker(delegate() {
 				MessageBox.Show("Error Message: "+ex.Message, KNSetupStorage.PROGRAM_NAME, MessageBoxButtons.OK, MessageBoxIcon.Error);
                 Logger.Log(ex," URL="+url.Split('?')[0],"117djgvnfdkgfd56");	
 				this.Close();
 				}));
+				}
 			}
 			finally
 			{
