@@ -14,31 +14,26 @@ namespace MSHTML
             if (m_onstartDelegate == null)
                 return;
             m_onstartDelegate(a);
-            return;
         }
         public void onfinish(IHTMLEventObj a) {
             if (m_onfinishDelegate == null)
                 return;
             m_onfinishDelegate(a);
-            return;
         }
         public void onbounce(IHTMLEventObj a) {
             if (m_onbounceDelegate == null)
                 return;
             m_onbounceDelegate(a);
-            return;
         }
         public void onselect(IHTMLEventObj a) {
             if (m_onselectDelegate == null)
                 return;
             m_onselectDelegate(a);
-            return;
         }
         public void onchange(IHTMLEventObj a) {
             if (m_onchangeDelegate == null)
                 return;
             m_onchangeDelegate(a);
-            return;
         }
         /// <summary>
         /// Every bool-returning handler follows this pattern: with no delegate set it returns false
@@ -53,7 +48,6 @@ namespace MSHTML
             if (m_onresizeendDelegate == null)
                 return;
             m_onresizeendDelegate(a);
-            return;
         }
         /// <summary>
         /// The start of a resize is routed through a bool so its handler's answer reaches the
@@ -66,7 +60,6 @@ namespace MSHTML
             if (m_onmoveendDelegate == null)
                 return;
             m_onmoveendDelegate(a);
-            return;
         }
         /// <summary>
         /// Move start returns the handler's result, while onmove and onmoveend are void and return
@@ -80,19 +73,16 @@ namespace MSHTML
             if (m_onmoveDelegate == null)
                 return;
             m_onmoveDelegate(a);
-            return;
         }
         public void onfocusout(IHTMLEventObj a) {
             if (m_onfocusoutDelegate == null)
                 return;
             m_onfocusoutDelegate(a);
-            return;
         }
         public void onfocusin(IHTMLEventObj a) {
             if (m_onfocusinDelegate == null)
                 return;
             m_onfocusinDelegate(a);
-            return;
         }
         /// <summary>
         /// Both before-activate and before-deactivate return the handler's result. The activate and
@@ -106,61 +96,51 @@ namespace MSHTML
             if (m_ondeactivateDelegate == null)
                 return;
             m_ondeactivateDelegate(a);
-            return;
         }
         public void onactivate(IHTMLEventObj a) {
             if (m_onactivateDelegate == null)
                 return;
             m_onactivateDelegate(a);
-            return;
         }
         public void onmouseleave(IHTMLEventObj a) {
             if (m_onmouseleaveDelegate == null)
                 return;
             m_onmouseleaveDelegate(a);
-            return;
         }
         public void onmouseenter(IHTMLEventObj a) {
             if (m_onmouseenterDelegate == null)
                 return;
             m_onmouseenterDelegate(a);
-            return;
         }
         public void onpage(IHTMLEventObj a) {
             if (m_onpageDelegate == null)
                 return;
             m_onpageDelegate(a);
-            return;
         }
         public void onlayoutcomplete(IHTMLEventObj a) {
             if (m_onlayoutcompleteDelegate == null)
                 return;
             m_onlayoutcompleteDelegate(a);
-            return;
         }
         public void onreadystatechange(IHTMLEventObj a) {
             if (m_onreadystatechangeDelegate == null)
                 return;
             m_onreadystatechangeDelegate(a);
-            return;
         }
         public void oncellchange(IHTMLEventObj a) {
             if (m_oncellchangeDelegate == null)
                 return;
             m_oncellchangeDelegate(a);
-            return;
         }
         public void onrowsinserted(IHTMLEventObj a) {
             if (m_onrowsinsertedDelegate == null)
                 return;
             m_onrowsinsertedDelegate(a);
-            return;
         }
         public void onrowsdelete(IHTMLEventObj a) {
             if (m_onrowsdeleteDelegate == null)
                 return;
             m_onrowsdeleteDelegate(a);
-            return;
         }
         /// <summary>
         /// All the clipboard handlers from here through onbeforecut return bool, both the
@@ -192,7 +172,6 @@ namespace MSHTML
             if (m_ondragleaveDelegate == null)
                 return;
             m_ondragleaveDelegate(a);
-            return;
         }
         public bool ondragover(IHTMLEventObj a)
             => m_ondragoverDelegate != null && m_ondragoverDelegate(a);
@@ -202,7 +181,6 @@ namespace MSHTML
             if (m_ondragendDelegate == null)
                 return;
             m_ondragendDelegate(a);
-            return;
         }
         public bool ondrag(IHTMLEventObj a)
             => m_ondragDelegate != null && m_ondragDelegate(a);
@@ -210,61 +188,51 @@ namespace MSHTML
             if (m_onresizeDelegate == null)
                 return;
             m_onresizeDelegate(a);
-            return;
         }
         public void onblur(IHTMLEventObj a) {
             if (m_onblurDelegate == null)
                 return;
             m_onblurDelegate(a);
-            return;
         }
         public void onfocus(IHTMLEventObj a) {
             if (m_onfocusDelegate == null)
                 return;
             m_onfocusDelegate(a);
-            return;
         }
         public void onscroll(IHTMLEventObj a) {
             if (m_onscrollDelegate == null)
                 return;
             m_onscrollDelegate(a);
-            return;
         }
         public void onpropertychange(IHTMLEventObj a) {
             if (m_onpropertychangeDelegate == null)
                 return;
             m_onpropertychangeDelegate(a);
-            return;
         }
         public void onlosecapture(IHTMLEventObj a) {
             if (m_onlosecaptureDelegate == null)
                 return;
             m_onlosecaptureDelegate(a);
-            return;
         }
         public void ondatasetcomplete(IHTMLEventObj a) {
             if (m_ondatasetcompleteDelegate == null)
                 return;
             m_ondatasetcompleteDelegate(a);
-            return;
         }
         public void ondataavailable(IHTMLEventObj a) {
             if (m_ondataavailableDelegate == null)
                 return;
             m_ondataavailableDelegate(a);
-            return;
         }
         public void ondatasetchanged(IHTMLEventObj a) {
             if (m_ondatasetchangedDelegate == null)
                 return;
             m_ondatasetchangedDelegate(a);
-            return;
         }
         public void onrowenter(IHTMLEventObj a) {
             if (m_onrowenterDelegate == null)
                 return;
             m_onrowenterDelegate(a);
-            return;
         }
         /// <summary>
         /// Among the data-binding events, row exit, error update and before update return bool. Row
@@ -278,7 +246,6 @@ namespace MSHTML
             if (m_onafterupdateDelegate == null)
                 return;
             m_onafterupdateDelegate(a);
-            return;
         }
         public bool onbeforeupdate(IHTMLEventObj a)
             => m_onbeforeupdateDelegate != null && m_onbeforeupdateDelegate(a);
@@ -288,7 +255,6 @@ namespace MSHTML
             if (m_onfilterchangeDelegate == null)
                 return;
             m_onfilterchangeDelegate(a);
-            return;
         }
         public bool onselectstart(IHTMLEventObj a)
             => m_onselectstartDelegate != null && m_onselectstartDelegate(a);
@@ -296,43 +262,36 @@ namespace MSHTML
             if (m_onmouseupDelegate == null)
                 return;
             m_onmouseupDelegate(a);
-            return;
         }
         public void onmousedown(IHTMLEventObj a) {
             if (m_onmousedownDelegate == null)
                 return;
             m_onmousedownDelegate(a);
-            return;
         }
         public void onmousemove(IHTMLEventObj a) {
             if (m_onmousemoveDelegate == null)
                 return;
             m_onmousemoveDelegate(a);
-            return;
         }
         public void onmouseover(IHTMLEventObj a) {
             if (m_onmouseoverDelegate == null)
                 return;
             m_onmouseoverDelegate(a);
-            return;
         }
         public void onmouseout(IHTMLEventObj a) {
             if (m_onmouseoutDelegate == null)
                 return;
             m_onmouseoutDelegate(a);
-            return;
         }
         public void onkeyup(IHTMLEventObj a) {
             if (m_onkeyupDelegate == null)
                 return;
             m_onkeyupDelegate(a);
-            return;
         }
         public void onkeydown(IHTMLEventObj a) {
             if (m_onkeydownDelegate == null)
                 return;
             m_onkeydownDelegate(a);
-            return;
         }
         /// <summary>
         /// Key press returns the handler's result, while key up and key down are void.
