@@ -35,10 +35,10 @@ namespace flipstatpro.service
 		{
 			int page = 1;
 			List<Listing> lst = null;
-			int maxLoop = (int)param;
+			int categoryId = (int)param;
 			// page++ hands the current page to searchProduct and then advances it; the loop ends
 			// on stop, a null result or an empty page.
-			while (_isRunning && (lst = _service.searchProduct(maxLoop, page++)) != null && lst.Count > 0)
+			while (_isRunning && (lst = _service.searchProduct(categoryId, page++)) != null && lst.Count > 0)
 			{
 				// _isRunning is checked for every listing, so stop takes effect in the middle of a
 				// page.
