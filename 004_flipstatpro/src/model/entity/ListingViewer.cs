@@ -46,14 +46,14 @@ namespace flipstatpro.model.entity
             load(Convert.ToInt32(e.ClickedItem.Tag.ToString()));
         }
 
-        private void updatePaging(int numOfRow, int total, int userPerPage, int page)
+        private void updatePaging(int numOfRow, int total, int rowsPerPage, int page)
         {
             // Ceiling division: 25 rows at 10 per page gives 2 + 1 = 3 pages. No rows gives 0
             // pages.
-            int totalPage = total == 0 ? 0 : (total / userPerPage + (total % userPerPage > 0 ? 1 : 0));
+            int totalPage = total == 0 ? 0 : (total / rowsPerPage + (total % rowsPerPage > 0 ? 1 : 0));
             // The range start is zero-based. Page 2 at 10 per page with 7 rows shows "from 10 to
             // 17".
-            _lbStatus.Text = String.Format("Showing {0}/{1} records from {2} to {3}", numOfRow, total, (page - 1) * userPerPage, (page - 1) * userPerPage + numOfRow);
+            _lbStatus.Text = String.Format("Showing {0}/{1} records from {2} to {3}", numOfRow, total, (page - 1) * rowsPerPage, (page - 1) * rowsPerPage + numOfRow);
             _lbStatus.ForeColor = numOfRow == 0 ? System.Drawing.Color.Red : System.Drawing.Color.Green;
             // A window of up to five pages either side of the current one. When totalPage is 0 the
             // loop adds nothing, leaving only << and >>.
