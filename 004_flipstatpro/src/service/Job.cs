@@ -50,7 +50,7 @@ namespace flipstatpro.service
 
         protected abstract object process(object param, ref ResultCode code);
 
-        public override void onProcess(object obj)
+        public override void onProcess(object param)
         {
             // Stays FAILED unless process sets it, so an exception still reports FAILED together
             // with a null summary.
@@ -60,7 +60,7 @@ namespace flipstatpro.service
             {
                 
                 _beginCallback(_type);
-                summary = process(obj, ref code);
+                summary = process(param, ref code);
             }
             catch(Exception ex)
             {
