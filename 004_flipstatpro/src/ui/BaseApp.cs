@@ -15,7 +15,7 @@ namespace flipstatpro.ui
     {
         #region Attributes
         private ListBox _logContainer = null;
-        protected Job j = null;
+        protected Job _job = null;
         private LogMessageCallback _messageCallback = null;
         private BeginCallback _beginCallback = null;
         private ProgressCallback _progressCallback = null;

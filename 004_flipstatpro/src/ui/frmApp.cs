@@ -62,14 +62,14 @@ namespace flipstatpro.ui
         void buttonSearch_Click(object sender, EventArgs e)
         {
             // The job takes the category id as its parameter and walks that category's pages.
-            j = new SearchListingJob(new FlippaService() { LoggerCallback = MessageCallback }, BeginCallback, ProgressCallback, EndCallback, MessageCallback);
-            j.start(((UIItem<int>)comboBoxCategory.SelectedItem).Value);
+            _job = new SearchListingJob(new FlippaService() { LoggerCallback = MessageCallback }, BeginCallback, ProgressCallback, EndCallback, MessageCallback);
+            _job.start(((UIItem<int>)comboBoxCategory.SelectedItem).Value);
         }
 
         void buttonStop_Click(object sender, EventArgs e)
         {
-            if (j != null)
-                j.stop();
+            if (_job != null)
+                _job.stop();
         }
 
         void buttonExportCsv_Click(object sender, EventArgs e)
@@ -77,8 +77,8 @@ namespace flipstatpro.ui
             saveFileDialogExport.Filter = ExportFileType.CSV_FORMAT;
             if (saveFileDialogExport.ShowDialog(this) == DialogResult.OK)
             {
-                j = new CsvExportJob(BeginCallback, ProgressCallback, EndCallback, MessageCallback);
-                j.start(saveFileDialogExport.FileName);
+                _job = new CsvExportJob(BeginCallback, ProgressCallback, EndCallback, MessageCallback);
+                _job.start(saveFileDialogExport.FileName);
             }
         }
 
@@ -87,8 +87,8 @@ namespace flipstatpro.ui
             saveFileDialogExport.Filter = ExportFileType.XML_FORMAT;
             if (saveFileDialogExport.ShowDialog(this) == DialogResult.OK)
             {
-                j = new XmlExportJob(BeginCallback, ProgressCallback, EndCallback, MessageCallback);
-                j.start(saveFileDialogExport.FileName);
+                _job = new XmlExportJob(BeginCallback, ProgressCallback, EndCallback, MessageCallback);
+                _job.start(saveFileDialogExport.FileName);
             }
         }
 
@@ -105,7 +105,7 @@ namespace flipstatpro.ui
             {
                 _closing = true;
                 e.Cancel = true;
-                j.stop();
+                _job.stop();
             }
         }
         #endregion
