@@ -43,10 +43,10 @@ namespace flipstatpro.service {
     /// <summary>
     /// Not implemented, always fails
     /// </summary>
-    /// <param name="u"></param>
-    /// <param name="p"></param>
+    /// <param name="user"></param>
+    /// <param name="password"></param>
     /// <returns></returns>
-    public override bool login(string u, string p) { return false; }
+    public override bool login(string user, string password) { return false; }
 
     /// <summary>
     /// Parse product from detail page
@@ -145,7 +145,7 @@ namespace flipstatpro.service {
           }
 
           //11. Parse semrush rank
-          HtmlNode n_semrusgURL = _doc.DocumentNode.SelectSingleNode("//a[contains(@class,'duediligence btn')]");
+          HtmlNode n_semrushURL = _doc.DocumentNode.SelectSingleNode("//a[contains(@class,'duediligence btn')]");
 
           try {
             if(n_websiteURL != null) {
@@ -273,11 +273,11 @@ namespace flipstatpro.service {
             }
             // The SEMrush rank needs a second request; without the due-diligence link the fields
             // gathered so far are returned.
-            if (n_semrusgURL == null) {
+            if (n_semrushURL == null) {
               return result;
             }
 
-            string link_href = HtmlEntity.DeEntitize(n_semrusgURL.Attributes["href"].Value).Trim();
+            string link_href = HtmlEntity.DeEntitize(n_semrushURL.Attributes["href"].Value).Trim();
             out_html = _client.get(link_href.StartsWith("http") ? link_href : URL_BASE + link_href);
             if(out_html.Length <= 0) {
               return result;

@@ -11,7 +11,7 @@ namespace welsarel.common.http
         protected HttpClient _client = new HttpClient();
         protected HtmlDocument _doc = new HtmlDocument();
 
-        public abstract bool login(string u, string p);
+        public abstract bool login(string user, string password);
 
         /// <summary>
         /// Ends a request in progress; the caller sees it fail.
