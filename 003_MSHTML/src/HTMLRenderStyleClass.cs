@@ -17,32 +17,32 @@ namespace MSHTML
         /// </summary>
         extern string IHTMLRenderStyle.textLineThroughStyle
         {
-            // TypeLibFunc 20 combines FHidden and FNonBrowsable, so the accessor stays callable
-            // but is hidden from browsing tools; InternalCall means the runtime supplies the body.
-            [MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc((short) 20)]
+            // FBindable and FDisplayBind mark the property as bound to data and shown to users as
+            // bindable; InternalCall means the runtime supplies the body.
+            [MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc(TypeLibFuncFlags.FBindable | TypeLibFuncFlags.FDisplayBind)]
             [return: MarshalAs(UnmanagedType.BStr)]
             get;
-            [MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc((short) 20)]
+            [MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc(TypeLibFuncFlags.FBindable | TypeLibFuncFlags.FDisplayBind)]
             [param: In, MarshalAs(UnmanagedType.BStr)]
             set;
         }
 
         extern string IHTMLRenderStyle.textUnderlineStyle
         {
-            [MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc((short) 20)]
+            [MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc(TypeLibFuncFlags.FBindable | TypeLibFuncFlags.FDisplayBind)]
             [return: MarshalAs(UnmanagedType.BStr)]
             get;
-            [MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc((short) 20)]
+            [MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc(TypeLibFuncFlags.FBindable | TypeLibFuncFlags.FDisplayBind)]
             [param: In, MarshalAs(UnmanagedType.BStr)]
             set;
         }
 
         extern string IHTMLRenderStyle.textEffect
         {
-            [MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc((short) 20)]
+            [MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc(TypeLibFuncFlags.FBindable | TypeLibFuncFlags.FDisplayBind)]
             [return: MarshalAs(UnmanagedType.BStr)]
             get;
-            [MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc((short) 20)]
+            [MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc(TypeLibFuncFlags.FBindable | TypeLibFuncFlags.FDisplayBind)]
             [param: In, MarshalAs(UnmanagedType.BStr)]
             set;
         }
@@ -53,30 +53,30 @@ namespace MSHTML
         /// </summary>
         extern object IHTMLRenderStyle.textColor
         {
-            [MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc((short) 20)]
+            [MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc(TypeLibFuncFlags.FBindable | TypeLibFuncFlags.FDisplayBind)]
             [return: MarshalAs(UnmanagedType.Struct)]
             get;
-            [MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc((short) 20)]
+            [MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc(TypeLibFuncFlags.FBindable | TypeLibFuncFlags.FDisplayBind)]
             [param: In, MarshalAs(UnmanagedType.Struct)]
             set;
         }
 
         extern object IHTMLRenderStyle.textBackgroundColor
         {
-            [MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc((short) 20)]
+            [MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc(TypeLibFuncFlags.FBindable | TypeLibFuncFlags.FDisplayBind)]
             [return: MarshalAs(UnmanagedType.Struct)]
             get;
-            [MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc((short) 20)]
+            [MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc(TypeLibFuncFlags.FBindable | TypeLibFuncFlags.FDisplayBind)]
             [param: In, MarshalAs(UnmanagedType.Struct)]
             set;
         }
 
         extern object IHTMLRenderStyle.textDecorationColor
         {
-            [MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc((short) 20)]
+            [MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc(TypeLibFuncFlags.FBindable | TypeLibFuncFlags.FDisplayBind)]
             [return: MarshalAs(UnmanagedType.Struct)]
             get;
-            [MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc((short) 20)]
+            [MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc(TypeLibFuncFlags.FBindable | TypeLibFuncFlags.FDisplayBind)]
             [param: In, MarshalAs(UnmanagedType.Struct)]
             set;
         }
@@ -86,9 +86,9 @@ namespace MSHTML
         /// </summary>
         extern int IHTMLRenderStyle.renderingPriority
         {
-            [MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc((short) 20)]
+            [MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc(TypeLibFuncFlags.FBindable | TypeLibFuncFlags.FDisplayBind)]
             get;
-            [MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc((short) 20)]
+            [MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc(TypeLibFuncFlags.FBindable | TypeLibFuncFlags.FDisplayBind)]
             [param: In]
             set;
         }
@@ -99,20 +99,20 @@ namespace MSHTML
         /// </summary>
         extern string IHTMLRenderStyle.defaultTextSelection
         {
-            [MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc((short) 20)]
+            [MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc(TypeLibFuncFlags.FBindable | TypeLibFuncFlags.FDisplayBind)]
             [return: MarshalAs(UnmanagedType.BStr)]
             get;
-            [MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc((short) 20)]
+            [MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc(TypeLibFuncFlags.FBindable | TypeLibFuncFlags.FDisplayBind)]
             [param: In, MarshalAs(UnmanagedType.BStr)]
             set;
         }
 
         extern string IHTMLRenderStyle.textDecoration
         {
-            [MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc((short) 20)]
+            [MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc(TypeLibFuncFlags.FBindable | TypeLibFuncFlags.FDisplayBind)]
             [return: MarshalAs(UnmanagedType.BStr)]
             get;
-            [MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc((short) 20)]
+            [MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc(TypeLibFuncFlags.FBindable | TypeLibFuncFlags.FDisplayBind)]
             [param: In, MarshalAs(UnmanagedType.BStr)]
             set;
         }
