@@ -1,12 +1,8 @@
 namespace MSHTML
 {
-    using System;
-    using System.Diagnostics.CodeAnalysis;
     using System.Reflection;
     using System.Runtime.CompilerServices;
     using System.Runtime.InteropServices;
-    using System.Runtime.InteropServices.ComTypes;
-    using System.Security;
 
     /// <summary>
     /// ComImport with this Guid makes the runtime create the engine's COM class; ClassInterface
