@@ -8,14 +8,14 @@ Partial Public Class MainForm
     ''' DogReport.pdf, then shows it in the viewer dialog.
     ''' </summary>
     Private Sub PrintDogDetailReport()
-        Dim winDir As String
+        Dim StartupPath As String
         Dim PDFDoc As New clsPDFCreator
-        winDir = Application.StartupPath
+        StartupPath = Application.StartupPath
         ' The record is updated and then saved before drawing, in the same order the closing
         ' handler uses.
         UpdateDetailRecord()
         WriteDataFile(CurrentDog)
-        Dim fname As String = winDir & "\DogReport.pdf".Replace("\"c, IO.Path.DirectorySeparatorChar)
+        Dim fname As String = StartupPath & "\DogReport.pdf".Replace("\"c, IO.Path.DirectorySeparatorChar)
         With PDFDoc
             .Title = "Doggie Details"
             ' Units are centimetres on A4 portrait with no margin, so x runs 0 to 21 and y runs 0

@@ -78,17 +78,17 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub TrainPrevButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrainPrevButton.Click
-        Dim x As Integer = 0
+        Dim Goback As Integer = 0
         UpdateTrainingRecords()
         WriteDataFile(CurrentDog)
-        ' Both branches step back six slots when the location is a multiple of three. For 9, x = 3
-        ' and 9 - (3 + 3) = 3. For 12, x = 0 and 12 - 6 = 6. GetTrainingRecords then loads from
+        ' Both branches step back six slots when the location is a multiple of three. For 9, Goback = 3
+        ' and 9 - (3 + 3) = 3. For 12, Goback = 0 and 12 - 6 = 6. GetTrainingRecords then loads from
         ' the new location, which is the same call Next makes without moving it.
-        x = TrainRecordLocation Mod 6
-        If x Then
-            TrainRecordLocation = TrainRecordLocation - (x + 3)
+        Goback = TrainRecordLocation Mod 6
+        If Goback Then
+            TrainRecordLocation = TrainRecordLocation - (Goback + 3)
         Else
-            TrainRecordLocation = TrainRecordLocation - 6 - x
+            TrainRecordLocation = TrainRecordLocation - 6 - Goback
         End If
         GetTrainingRecords()
         DisplayTrainRecordsStatusline()
@@ -183,7 +183,7 @@ Partial Public Class MainForm
 
         If TrainRecordCount > 0 Then
 
-            Dim ik, FilePath As String
+            Dim PDFFileName, FilePath As String
             Dim r, c As Integer
             Dim y As Double
             Dim rec() As Object
@@ -197,14 +197,14 @@ Partial Public Class MainForm
                 UpdateTrainingRecords()
                 WriteDataFile(CurrentDog)
                 ' The report always goes to this one file name in the program folder.
-                ik = FilePath & "\DogTrainingReport.pdf".Replace("\"c, IO.Path.DirectorySeparatorChar)
+                PDFFileName = FilePath & "\DogTrainingReport.pdf".Replace("\"c, IO.Path.DirectorySeparatorChar)
                 .Title = "Doggie Details"
                 .ScaleMode = clsPDFCreator.pdfScaleMode.pdfCentimeter
                 .PaperSize = pdfPaperSize.pdfA4
                 .Margin = 0
                 .Orientation = pdfPageOrientation.pdfPortrait
                 .EncodeASCII85 = True
-                .InitPDFFile(ik)
+                .InitPDFFile(PDFFileName)
                 Try
                     'Load Fonts 
                     .LoadFont("Fnt1", "Courier New", pdfFontStyle.pdfNormal)
@@ -315,7 +315,7 @@ Partial Public Class MainForm
             Try
                 ' A failure to open the report in the viewer is shown in a message rather than
                 ' thrown.
-                PDFForm.AxAcroPDF1.LoadFile(ik)
+                PDFForm.AxAcroPDF1.LoadFile(PDFFileName)
                 PDFForm.ShowDialog()
             Catch ex As Exception
                 MsgBox("PDF Load Error: " & ex.Message, MsgBoxStyle.Critical, "Print Error")
