@@ -458,20 +458,19 @@ namespace MassiveKeywordListBuilder {
 
 					// One table collects words across all three counting phases; only words whose
 					// total reaches minok become rows.
-					Hashtable missed=new Hashtable();
+					Hashtable wordcounts=new Hashtable();
 					SERPDensityCalculator densitycalculator=new SERPDensityCalculator(mainform);
 					SERPPage serppage=densitycalculator.parsePage(page,url,true);
 					int allwords=serppage.text.Split(" ".ToCharArray()).Length;
-					new UtilStore();
 
 					Invoke(new MethodInvoker(delegate() { blinkL.Text="Please wait... calculating data, phase 1..."; }));
-					densitycalculator.getWordCounts(serppage,missed);
+					densitycalculator.getWordCounts(serppage,wordcounts);
 					Invoke(new MethodInvoker(delegate() { blinkL.Text="Please wait... calculating data, phase 2..."; }));
-					densitycalculator.getWordCounts2(serppage,missed);
+					densitycalculator.getWordPairCounts(serppage,wordcounts);
 					Invoke(new MethodInvoker(delegate() { blinkL.Text="Please wait... calculating data, phase 3..."; }));
-					densitycalculator.getWordCounts3(serppage,missed);
+					densitycalculator.getWordTripleCounts(serppage,wordcounts);
 
-					foreach(SERPWord sw in missed.Values) {
+					foreach(SERPWord sw in wordcounts.Values) {
 						if(sw.total>=densitycalculator.minok) {
 
 							ListViewItem newitem=new ListViewItem(sw.word);
@@ -531,7 +530,7 @@ namespace MassiveKeywordListBuilder {
 							founditems.Add(newitem);
 						}
 					}
-					missed=null;
+					wordcounts=null;
 				}
 				sucsess=true;
 					

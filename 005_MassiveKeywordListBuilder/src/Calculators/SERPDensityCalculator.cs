@@ -94,23 +94,23 @@ namespace MassiveKeywordListBuilder.Calculators
             String h345 = (h3 + " " + h4).Trim() + " " + h5;
             h345 = h345.Trim();
 
-            SERPPage page1 = new SERPPage();
+            SERPPage serppage = new SERPPage();
             
-            page1.realtitle = realtitle;
-            page1.title = getOnlyText(title);
-            page1.description = getOnlyText(description);
-            page1.keywords = getOnlyText(kw_meta);
-            page1.h1 = getOnlyText(h1);
-            page1.h2 = getOnlyText(h2);
-            page1.h345 = getOnlyText(h345);
-            page1.a = getOnlyText(href.ToLower());
-            page1.b = getOnlyText(b);
-            page1.body = getOnlyText(body);
-            page1.text = page1.title + " " + page1.keywords + " " + page1.description + " " + page1.body;
-            page1.text = page1.text.Replace("  ", " ").Trim();
+            serppage.realtitle = realtitle;
+            serppage.title = getOnlyText(title);
+            serppage.description = getOnlyText(description);
+            serppage.keywords = getOnlyText(kw_meta);
+            serppage.h1 = getOnlyText(h1);
+            serppage.h2 = getOnlyText(h2);
+            serppage.h345 = getOnlyText(h345);
+            serppage.a = getOnlyText(href.ToLower());
+            serppage.b = getOnlyText(b);
+            serppage.body = getOnlyText(body);
+            serppage.text = serppage.title + " " + serppage.keywords + " " + serppage.description + " " + serppage.body;
+            serppage.text = serppage.text.Replace("  ", " ").Trim();
 
 
-            return page1;
+            return serppage;
         }
 
         /// <summary>
@@ -207,7 +207,7 @@ namespace MassiveKeywordListBuilder.Calculators
 
 
             
-            SERPWord word1 = null;
+            SERPWord serpword = null;
 
                 // Repeated words are processed again and simply overwrite the same entry with
                 // identical values.
@@ -223,36 +223,36 @@ namespace MassiveKeywordListBuilder.Calculators
                     // An existing entry from another page is reused and its counts replaced, not
                     // added to, so the table holds the last page's numbers.
                     if (htable[c] != null)
-                        word1 = (SERPWord)htable[c];
+                        serpword = (SERPWord)htable[c];
                     else
-                        word1 = new SERPWord();
-                    word1.word = c;
-                    word1.found = nr;
+                        serpword = new SERPWord();
+                    serpword.word = c;
+                    serpword.found = nr;
 
-                    word1.body = store.StrCount(" " + page.body + " ", " " + c + " ");
-                    word1.title = store.StrCount(" " + page.title + " ", " " + c + " ");
-                    word1.a = store.StrCount(" " + page.a + " ", " " + c + " ");
-                    word1.b = store.StrCount(" " + page.b + " ", " " + c + " ");
-                    word1.h1 = store.StrCount(" " + page.h1 + " ", " " + c + " ");
-                    word1.h2 = store.StrCount(" " + page.h2 + " ", " " + c + " ");
-                    word1.h345 = store.StrCount(" " + page.h345 + " ", " " + c + " ");
-                    word1.description = store.StrCount(" " + page.description + " ", " " + c + " ");
-                    word1.keywords = store.StrCount(" " + page.keywords + " ", " " + c + " ");
+                    serpword.body = store.StrCount(" " + page.body + " ", " " + c + " ");
+                    serpword.title = store.StrCount(" " + page.title + " ", " " + c + " ");
+                    serpword.a = store.StrCount(" " + page.a + " ", " " + c + " ");
+                    serpword.b = store.StrCount(" " + page.b + " ", " " + c + " ");
+                    serpword.h1 = store.StrCount(" " + page.h1 + " ", " " + c + " ");
+                    serpword.h2 = store.StrCount(" " + page.h2 + " ", " " + c + " ");
+                    serpword.h345 = store.StrCount(" " + page.h345 + " ", " " + c + " ");
+                    serpword.description = store.StrCount(" " + page.description + " ", " " + c + " ");
+                    serpword.keywords = store.StrCount(" " + page.keywords + " ", " " + c + " ");
 
                     // total excludes links, bold and headings, which are kept only as separate
                     // counts.
-                    word1.total = word1.body + word1.description + word1.title + word1.keywords;
+                    serpword.total = serpword.body + serpword.description + serpword.title + serpword.keywords;
 
-                    if (htable[word1.word] != null)
-                        htable[word1.word] = word1;
+                    if (htable[serpword.word] != null)
+                        htable[serpword.word] = serpword;
                     else
-                        htable.Add(word1.word, word1);
+                        htable.Add(serpword.word, serpword);
                 }
             }
         }
 
         // Слова 2 уровня
-        public void getWordCounts2(SERPPage page, Hashtable htable)
+        public void getWordPairCounts(SERPPage page, Hashtable htable)
         {
             //getting words
             String text = page.text;
@@ -278,7 +278,7 @@ namespace MassiveKeywordListBuilder.Calculators
                     j++;
                 }
             }
-            SERPWord word1 = null;
+            SERPWord serpword = null;
 
             // Steps by 2, so pairs do not overlap: words 1-2, 3-4, and so on; a final odd word is
             // skipped.
@@ -293,35 +293,35 @@ namespace MassiveKeywordListBuilder.Calculators
                     if ((nr >= minok) && (c.Length >= 2*minlength))
                     {
                         if (htable[c] != null)
-                            word1 = (SERPWord)htable[c];
+                            serpword = (SERPWord)htable[c];
                         else
-                            word1 = new SERPWord();
-                        word1.word = c;
-                        word1.found = nr;
+                            serpword = new SERPWord();
+                        serpword.word = c;
+                        serpword.found = nr;
 
-                        word1.body = store.StrCount(" " + page.body + " ", " " + c + " ");
-                        word1.title = store.StrCount(" " + page.title + " ", " " + c + " ");
-                        word1.a = store.StrCount(" " + page.a + " ", " " + c + " ");
-                        word1.b = store.StrCount(" " + page.b + " ", " " + c + " ");
-                        word1.h1 = store.StrCount(" " + page.h1 + " ", " " + c + " ");
-                        word1.h2 = store.StrCount(" " + page.h2 + " ", " " + c + " ");
-                        word1.h345 = store.StrCount(" " + page.h345 + " ", " " + c + " ");
-                        word1.description = store.StrCount(" " + page.description + " ", " " + c + " ");
-                        word1.keywords = store.StrCount(" " + page.keywords + " ", " " + c + " ");
+                        serpword.body = store.StrCount(" " + page.body + " ", " " + c + " ");
+                        serpword.title = store.StrCount(" " + page.title + " ", " " + c + " ");
+                        serpword.a = store.StrCount(" " + page.a + " ", " " + c + " ");
+                        serpword.b = store.StrCount(" " + page.b + " ", " " + c + " ");
+                        serpword.h1 = store.StrCount(" " + page.h1 + " ", " " + c + " ");
+                        serpword.h2 = store.StrCount(" " + page.h2 + " ", " " + c + " ");
+                        serpword.h345 = store.StrCount(" " + page.h345 + " ", " " + c + " ");
+                        serpword.description = store.StrCount(" " + page.description + " ", " " + c + " ");
+                        serpword.keywords = store.StrCount(" " + page.keywords + " ", " " + c + " ");
 
-                        word1.total = word1.body + word1.description + word1.title + word1.keywords;
+                        serpword.total = serpword.body + serpword.description + serpword.title + serpword.keywords;
 
-                        if (htable[word1.word] != null)
-                            htable[word1.word] = word1;
+                        if (htable[serpword.word] != null)
+                            htable[serpword.word] = serpword;
                         else
-                            htable.Add(word1.word, word1);
+                            htable.Add(serpword.word, serpword);
                     }
                 }
             }
         }
 
         // Слова 3 уровня
-        public void getWordCounts3(SERPPage page, Hashtable htable)
+        public void getWordTripleCounts(SERPPage page, Hashtable htable)
         {
             //getting words
             String text = page.text;
@@ -345,7 +345,7 @@ namespace MassiveKeywordListBuilder.Calculators
                     j++;
                 }
             }
-            SERPWord word1 = null;
+            SERPWord serpword = null;
             // Steps by 3 without overlap; a trailing group of two words is still tried, but its
             // length test against 3*minlength is stricter.
             for (int i = 0; i < words_array.Count; i += 3)
@@ -363,28 +363,28 @@ namespace MassiveKeywordListBuilder.Calculators
                     if ((nr >= minok) && (c.Length >= 3*minlength))
                     {
                         if (htable[c] != null)
-                            word1 = (SERPWord)htable[c];
+                            serpword = (SERPWord)htable[c];
                         else
-                            word1 = new SERPWord();
-                        word1.word = c;
-                        word1.found = nr;
+                            serpword = new SERPWord();
+                        serpword.word = c;
+                        serpword.found = nr;
 
-                        word1.body = store.StrCount(" " + page.body + " ", " " + c + " ");
-                        word1.title = store.StrCount(" " + page.title + " ", " " + c + " ");
-                        word1.a = store.StrCount(" " + page.a + " ", " " + c + " ");
-                        word1.b = store.StrCount(" " + page.b + " ", " " + c + " ");
-                        word1.h1 = store.StrCount(" " + page.h1 + " ", " " + c + " ");
-                        word1.h2 = store.StrCount(" " + page.h2 + " ", " " + c + " ");
-                        word1.h345 = store.StrCount(" " + page.h345 + " ", " " + c + " ");
-                        word1.description = store.StrCount(" " + page.description + " ", " " + c + " ");
-                        word1.keywords = store.StrCount(" " + page.keywords + " ", " " + c + " ");
+                        serpword.body = store.StrCount(" " + page.body + " ", " " + c + " ");
+                        serpword.title = store.StrCount(" " + page.title + " ", " " + c + " ");
+                        serpword.a = store.StrCount(" " + page.a + " ", " " + c + " ");
+                        serpword.b = store.StrCount(" " + page.b + " ", " " + c + " ");
+                        serpword.h1 = store.StrCount(" " + page.h1 + " ", " " + c + " ");
+                        serpword.h2 = store.StrCount(" " + page.h2 + " ", " " + c + " ");
+                        serpword.h345 = store.StrCount(" " + page.h345 + " ", " " + c + " ");
+                        serpword.description = store.StrCount(" " + page.description + " ", " " + c + " ");
+                        serpword.keywords = store.StrCount(" " + page.keywords + " ", " " + c + " ");
 
-                        word1.total = word1.body + word1.description + word1.title + word1.keywords;
+                        serpword.total = serpword.body + serpword.description + serpword.title + serpword.keywords;
 
-                        if (htable[word1.word] != null)
-                            htable[word1.word] = word1;
+                        if (htable[serpword.word] != null)
+                            htable[serpword.word] = serpword;
                         else
-                            htable.Add(word1.word, word1);
+                            htable.Add(serpword.word, serpword);
                     }
                 }
             }
