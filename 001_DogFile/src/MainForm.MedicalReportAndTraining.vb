@@ -303,12 +303,12 @@ Partial Public Class MainForm
         'Concatenate Year(yyyy) + Month(mm) + Day(dd) For Sorting Purposes
         'This Ensures the TrainArray IS in Fact Sorted By Date
         While i <= (TrainRecordCount - 1)
-            SortArray(i) = (DogTrainArray(i).Substring(0, 10))
+            SortArray(i) = DogTrainArray(i).Substring(0, 10)
             ' The date is taken as the first ten characters, with day at 0, month at 3 and year at
             ' 6, and rebuilt as yyyymmdd. A fixed-width yyyymmdd key sorts as text in date order,
             ' e.g. "dd/mm/yyyy" becomes "yyyymmdd". 999 - i follows it, so records of one date
             ' sort in reverse of their order here.
-            SortArray(i) = (SortArray(i)).Substring(6, 4) & (SortArray(i)).Substring(3, 2) & (SortArray(i)).Substring(0, 2) & Format(999 - i, "000")
+            SortArray(i) = SortArray(i).Substring(6, 4) & SortArray(i).Substring(3, 2) & SortArray(i).Substring(0, 2) & Format(999 - i, "000")
             i += 1
         End While
 
@@ -526,8 +526,8 @@ Partial Public Class MainForm
             'Concatenate Year(yyyy) + Month(mm) + Day(dd) For Sorting Purposes
             'This Ensures the TrainArray IS in Fact Sorted By Date
             While i <= (TrainRecordCount - 1)
-                SortArray(i) = (DogTrainArray(i).Substring(0, 10))
-                SortArray(i) = (SortArray(i)).Substring(6, 4) & (SortArray(i)).Substring(3, 2) & (SortArray(i)).Substring(0, 2)
+                SortArray(i) = DogTrainArray(i).Substring(0, 10)
+                SortArray(i) = SortArray(i).Substring(6, 4) & SortArray(i).Substring(3, 2) & SortArray(i).Substring(0, 2)
                 i += 1
             End While
 

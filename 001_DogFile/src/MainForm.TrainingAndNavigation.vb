@@ -11,7 +11,7 @@ Partial Public Class MainForm
         ' Each slot is saved as "date|session|commands|notes". An empty box is saved as "~" so
         ' every field keeps a value between the separators. The report tests for "~" to leave the
         ' session blank, skip the commands or print "None" for notes.
-        Dim Date3, TrainSession1comment, TrainSession2comment, TrainSession3comment, Command1comment, Command2comment, Command3comment, Notes1comment, Notes2comment, Notes3comment As String
+        Dim TrainSession1comment, TrainSession2comment, TrainSession3comment, Command1comment, Command2comment, Command3comment, Notes1comment, Notes2comment, Notes3comment As String
 
         If TrainSessionTextBox1.Text = "" Then
             TrainSession1comment = "~"
@@ -172,7 +172,7 @@ Partial Public Class MainForm
 
         ' A count of 0 converts to False and clears the label.
         If TrainRecordCount Then
-            RecordCountLabel.Text = "Training Record(s) " & CStr(TrainRecordLocation - 2) & " to " & MIN & " of " & CStr(TrainRecordCount)
+            RecordCountLabel.Text = "Training Record(s) " & TrainRecordLocation - 2 & " to " & MIN & " of " & TrainRecordCount
         Else
             RecordCountLabel.Text = ""
         End If
@@ -243,7 +243,7 @@ Partial Public Class MainForm
                         .SetColorFill(RGB(0, 0, 0))
                         .SetColorStroke(RGB(205, 133, 63))
                         .SetLineWidth(0.02)
-                        .DrawText(9.4, 1, "Page " & CStr(c), "Fnt6", 16, pdfTextAlign.pdfCenter, 0)
+                        .DrawText(9.4, 1, "Page " & c, "Fnt6", 16, pdfTextAlign.pdfCenter, 0)
                     End If
 
                     ' The date is read from rec(1), so the fields are taken here at indexes 1 to
