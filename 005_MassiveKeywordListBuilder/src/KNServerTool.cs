@@ -462,10 +462,10 @@ namespace MassiveKeywordListBuilder
 		public void loadBrow() {
 			// Navigate2 takes every argument by reference as an object, so each value needs a
 			// local; one local serves several parameters.
-			Object m1 = url;
-			Object m2 = "";
-			Object m3 = 0;
-			Invoke(new MethodInvoker(delegate() { toolBROW.Navigate2(ref m1, ref m3, ref m3, ref m2, ref m2); }));
+			Object address = url;
+			Object empty = "";
+			Object zero = 0;
+			Invoke(new MethodInvoker(delegate() { toolBROW.Navigate2(ref address, ref zero, ref zero, ref empty, ref empty); }));
                     
 		}
 		private void toolBROW_DownloadComplete(object sender, System.EventArgs e)
@@ -483,12 +483,12 @@ namespace MassiveKeywordListBuilder
 			}
 			// loaderror stays set until back, forward or refresh clears it, so every later
 			// download in this page still reports the error.
-			if (loaderror == true) {
+			if (loaderror) {
 				bool stillvisible = true;
 				if (toolBROW.Document != null) {
 					MSHTML.IHTMLDocument2 doc = toolBROW.Document as MSHTML.IHTMLDocument2;
-					if ((doc as MSHTML.IHTMLDocument2).body != null) {
-						String htmlcontentstr = (doc as MSHTML.IHTMLDocument2).body.innerHTML;
+					if (doc.body != null) {
+						String htmlcontentstr = doc.body.innerHTML;
 						// A body without this text counts as real server content, so the message
 						// is hidden. With no document, no body, or this text present, the message
 						// stays visible.
