@@ -30,7 +30,7 @@ namespace MassiveKeywordListBuilder
 			mainform  = parentform;
 			keywT.Text=mainform.contentMenuStr.Trim();
 
-			if (mainform.contentMenuType==1)
+			if (mainform.contentMenuType==KNMassiveKWList.CMENU_WORD)
 			{
 				label1.Text="Keyword(s):";
 				termC.Items.Clear();
@@ -149,7 +149,7 @@ namespace MassiveKeywordListBuilder
 
 		private void showB_Click(object sender, System.EventArgs e)
 		{
-			if (mainform.contentMenuType==1)			//	keyword
+			if (mainform.contentMenuType==KNMassiveKWList.CMENU_WORD)			//	keyword
 			{
 				string term="";
 				if (termC.SelectedIndex==0){term="&date=2006";}
@@ -205,10 +205,10 @@ namespace MassiveKeywordListBuilder
 				if (termC.SelectedIndex==3){term="&r=2y";}	
 				if (termC.SelectedIndex==4){term="&r=max";}	
 
-                            object strURL2 = "http://traffic.alexa.com/graph?w="+580+"&h="+260+term+"&u="+HttpUtility.UrlEncode(keywT.Text.Trim());
-                            object Flags2 = 0;
-                            object TargetFrameName2 = "";
-                            trendBROW.Navigate2(ref strURL2, ref Flags2, ref Flags2, ref TargetFrameName2, ref TargetFrameName2);
+                            object strURL = "http://traffic.alexa.com/graph?w="+580+"&h="+260+term+"&u="+HttpUtility.UrlEncode(keywT.Text.Trim());
+                            object Flags = 0;
+                            object TargetFrameName = "";
+                            trendBROW.Navigate2(ref strURL, ref Flags, ref Flags, ref TargetFrameName, ref TargetFrameName);
 			}
 		}
 
