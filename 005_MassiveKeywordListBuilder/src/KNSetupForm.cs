@@ -80,9 +80,9 @@ namespace MassiveKeywordListBuilder
 			// Storage keeps the delay and the timeout in milliseconds, but the track bars show
 			// seconds, so the value is divided by 1000 here. Integer division truncates, so 3500
 			// shows as 3. A result outside the bar's Minimum..Maximum makes TrackBar throw.
-			delayFactorTB.Value = Convert.ToInt32(mainform.setupstorage.delayFactorTB)/1000;
-			delayFreqFactorTB.Value = Convert.ToInt32(mainform.setupstorage.delayFreqFactorTB);
-			connectionTimeOutTB.Value = Convert.ToInt32(mainform.setupstorage.connectionTimeOutTB)/1000;
+			delayFactorTB.Value = mainform.setupstorage.delayFactorTB/1000;
+			delayFreqFactorTB.Value = mainform.setupstorage.delayFreqFactorTB;
+			connectionTimeOutTB.Value = mainform.setupstorage.connectionTimeOutTB/1000;
 
 		}
 
@@ -623,7 +623,7 @@ namespace MassiveKeywordListBuilder
 			mainform.setupstorage.delayFactorTB = this.delayFactorTB.Value * 1000;
 			mainform.setupstorage.delayFreqFactorTB = this.delayFreqFactorTB.Value;
 			mainform.setupstorage.connectionTimeOutTB = this.connectionTimeOutTB.Value * 1000;
-			mainform.setupstorage.connectionTimeout = Convert.ToInt32(this.connectionTimeOutTB.Value) * 1000;
+			mainform.setupstorage.connectionTimeout = this.connectionTimeOutTB.Value * 1000;
 
 			// Serialization comes after every field is assigned, so the file matches the dialog.
 			KNSerializator knserial = new KNSerializator();
