@@ -72,9 +72,8 @@ namespace MassiveKeywordListBuilder.Util {
 		/// Returns null for a missing or empty key.
 		/// </summary>
 		public string IniReadValue(string Section, string Key) {
-			StringBuilder temp = new StringBuilder(GetPrivateProfileString(Section, Key, "", this.path));
-			if(temp.ToString() == "") { return null; }
-			string ret = temp.ToString();
+			string ret = GetPrivateProfileString(Section, Key, "", this.path);
+			if(ret == "") { return null; }
 			return Encoding.Default.GetString(Convert.FromBase64String(ret));
 		}
 	}
