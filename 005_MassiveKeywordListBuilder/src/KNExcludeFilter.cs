@@ -264,12 +264,12 @@ namespace MassiveKeywordListBuilder
 		{
 			while(keywLV.CheckedIndices.Count>0)
 			{
-				string text = keywLV.Items[((int)keywLV.CheckedIndices[0])].Text;
+				string text = keywLV.Items[keywLV.CheckedIndices[0]].Text;
 				if(densityform!=null)
 					densityform.exlstorage.exclList.Remove(text);
 				if(mainlform!=null)
 					mainlform.exlstorage.exclList.Remove(text);
-				keywLV.Items.RemoveAt((int)keywLV.CheckedIndices[0]);
+				keywLV.Items.RemoveAt(keywLV.CheckedIndices[0]);
 			}
 		}
 
@@ -310,7 +310,7 @@ namespace MassiveKeywordListBuilder
 		{
 			for(int i = 0; i<keywLV.Items.Count; i++)
 			{
-				((ListViewItem)keywLV.Items[i]).Checked = true;
+				keywLV.Items[i].Checked = true;
 			}
 		}
 
@@ -318,7 +318,7 @@ namespace MassiveKeywordListBuilder
 		{
 			for(int i = 0; i<keywLV.Items.Count; i++)
 			{
-				((ListViewItem)keywLV.Items[i]).Checked = false;
+				keywLV.Items[i].Checked = false;
 			}
 		}
 
@@ -341,13 +341,13 @@ namespace MassiveKeywordListBuilder
 		private void addB_Click(object sender, System.EventArgs e)
 		{
 
-			Regex regex1 = new Regex(@"[^\w]+");
-			Regex regex2 = new Regex(@"\s+");
+			Regex nonword = new Regex(@"[^\w]+");
+			Regex spaces = new Regex(@"\s+");
 
 			// Lowercases, turns each run of non-word characters into one space, then trims. For
 			// example, "Hello,  World!" becomes "hello world". Input that is only punctuation ends
 			// up as "" and is ignored.
-			string str = regex2.Replace(regex1.Replace(keywT.Text.ToLower(), @" "), @" ").Trim();
+			string str = spaces.Replace(nonword.Replace(keywT.Text.ToLower(), @" "), @" ").Trim();
 
 			if(str!="")
 			{
@@ -372,11 +372,11 @@ namespace MassiveKeywordListBuilder
 		{
 			if(keywLV.SelectedIndices.Count>0)
 			{
-				Regex regex1 = new Regex(@"[^\w]+");
-				Regex regex2 = new Regex(@"\s+");
+				Regex nonword = new Regex(@"[^\w]+");
+				Regex spaces = new Regex(@"\s+");
 
 				// Applies the same normalization as adding, so a renamed entry matches added ones.
-				string str = regex2.Replace(regex1.Replace(keywT.Text.ToLower(), @" "), @" ").Trim();
+				string str = spaces.Replace(nonword.Replace(keywT.Text.ToLower(), @" "), @" ").Trim();
 
 				if(str!="")
 				{
@@ -394,7 +394,7 @@ namespace MassiveKeywordListBuilder
 						}
 						else
 						{
-							MessageBox.Show((IWin32Window)this, "Keyword already in list.", KNSetupStorage.PROGRAM_NAME, MessageBoxButtons.OK, MessageBoxIcon.Error);
+							MessageBox.Show(this, "Keyword already in list.", KNSetupStorage.PROGRAM_NAME, MessageBoxButtons.OK, MessageBoxIcon.Error);
 						}
 					}
 
@@ -409,7 +409,7 @@ namespace MassiveKeywordListBuilder
 						}
 						else
 						{
-							MessageBox.Show((IWin32Window)this, "Keyword already in list.", KNSetupStorage.PROGRAM_NAME, MessageBoxButtons.OK, MessageBoxIcon.Error);
+							MessageBox.Show(this, "Keyword already in list.", KNSetupStorage.PROGRAM_NAME, MessageBoxButtons.OK, MessageBoxIcon.Error);
 						}
 					}
 				}			
