@@ -652,23 +652,23 @@ namespace MassiveKeywordListBuilder {
 		/// in small ones.
 		/// </summary>
 		private void statsB_Click(object sender, System.EventArgs e) {
-			ArrayList litems1 = new ArrayList();
-			ArrayList litems2 = new ArrayList();
+			ArrayList litemsNew = new ArrayList();
+			ArrayList litemsRetry = new ArrayList();
 			foreach(ListViewItem lvi in keywordLV.Items) {
 				ListViewStatItem statitem = new ListViewStatItem();
 				statitem.keyword = lvi.Text;
 				statitem.item = lvi;
 				if(lvi.SubItems[2].Text == "not run")
-					litems1.Add(statitem);
+					litemsNew.Add(statitem);
 				else if(lvi.SubItems[2].Text == "n/a")
-					litems2.Add(statitem);
+					litemsRetry.Add(statitem);
 			}
-			if(litems1.Count + litems2.Count == 0) {
+			if(litemsNew.Count + litemsRetry.Count == 0) {
 				MessageBox.Show(this, "There are no keywords without statistics. Build a list first.", KNSetupStorage.PROGRAM_NAME, MessageBoxButtons.OK, MessageBoxIcon.Information);
 				return;
 			}
 			statusL.Text = "Please wait... retrieving statistics ...";
-			KNMassKWStatsCalculator calc = new KNMassKWStatsCalculator(this, litems1, litems2);
+			KNMassKWStatsCalculator calc = new KNMassKWStatsCalculator(this, litemsNew, litemsRetry);
 			StartCalculation(new ThreadStart(calc.Calculate));
 		}
 

@@ -20,16 +20,16 @@ namespace MassiveKeywordListBuilder.Calculators
 		public static int cntr = 0;
 		private KNMassiveKWList mainform=null;
 		public static Hashtable allThreads = null;
-		public static ArrayList litemsStats1 = null; 
-		public static ArrayList litemsStats2 = null;
+		public static ArrayList litemsStatsNew = null; 
+		public static ArrayList litemsStatsRetry = null;
 		public static int threadStep = 500;
 		public static int totalIndex = 0;
 
-		public KNMassKWStatsCalculator(KNMassiveKWList parentform, ArrayList litems1, ArrayList litems2)
+		public KNMassKWStatsCalculator(KNMassiveKWList parentform, ArrayList litemsNew, ArrayList litemsRetry)
 		{
 			mainform = parentform;
-			litemsStats1 = litems1;
-			litemsStats2 = litems2;
+			litemsStatsNew = litemsNew;
+			litemsStatsRetry = litemsRetry;
 		}
 		public void Calculate()
 		{
@@ -40,11 +40,11 @@ namespace MassiveKeywordListBuilder.Calculators
 			{
 				allThreads = new Hashtable();
 				int pointer = 0;
-				while(litemsStats1.Count>pointer)
+				while(litemsStatsNew.Count>pointer)
 				{
 					// The last batch is shortened to the remainder. For example, 1200 items give
 					// batches of 500, 500 and 200.
-					ArrayList steplist = litemsStats1.GetRange(pointer, ((litemsStats1.Count>(pointer+threadStep))?threadStep:litemsStats1.Count-pointer));
+					ArrayList steplist = litemsStatsNew.GetRange(pointer, ((litemsStatsNew.Count>(pointer+threadStep))?threadStep:litemsStatsNew.Count-pointer));
 					DoMassKWStats(steplist);
 					pointer = pointer + threadStep;
 				}
@@ -52,9 +52,9 @@ namespace MassiveKeywordListBuilder.Calculators
 				// threadStep is static and is not reset, so after one run, later runs also use 9
 				// for list 1.
 				threadStep=9;
-				while(litemsStats2.Count>pointer)
+				while(litemsStatsRetry.Count>pointer)
 				{
-					ArrayList steplist = litemsStats2.GetRange(pointer, ((litemsStats2.Count>(pointer+threadStep))?threadStep:litemsStats2.Count-pointer));
+					ArrayList steplist = litemsStatsRetry.GetRange(pointer, ((litemsStatsRetry.Count>(pointer+threadStep))?threadStep:litemsStatsRetry.Count-pointer));
 					DoMassKWStats(steplist);
 					pointer = pointer + threadStep;
 				}
@@ -112,7 +112,7 @@ namespace MassiveKeywordListBuilder.Calculators
 		{
 			totalIndex = totalIndex+items.Count;
 			// The total processed is measured against the combined size of both lists.
-			mainform.RecalculateMassKWStatsCalculatedProgress(items,totalIndex,litemsStats1.Count+litemsStats2.Count);
+			mainform.RecalculateMassKWStatsCalculatedProgress(items,totalIndex,litemsStatsNew.Count+litemsStatsRetry.Count);
 		}
 	}
 }
