@@ -51,7 +51,7 @@ namespace MassiveKeywordListBuilder.Calculators
 				// into keywordList.
 				if(mainform.usemetaCB.Checked)
 				{
-					KNMetaKWCalculator meta = new KNMetaKWCalculator(mainform,((Control)(mainform.keywT)).Text.Trim().ToLower(), Convert.ToInt32(mainform.maxkeywordsCN.Value), Convert.ToInt32(mainform.maxmetkwlenCN.Value));
+					KNMetaKWCalculator meta = new KNMetaKWCalculator(mainform,mainform.keywT.Text.Trim().ToLower(), Convert.ToInt32(mainform.maxkeywordsCN.Value), Convert.ToInt32(mainform.maxmetkwlenCN.Value));
 					meta.Calculate();
 				}
 				int i=0;
@@ -59,7 +59,7 @@ namespace MassiveKeywordListBuilder.Calculators
 				// The loop runs while unprocessed items remain below the keyword limit, or while
 				// workers are still running. It always stops once the form's list reaches the
 				// limit.
-				while( (i<keywordList.Count && (decimal)keywordList.Count < mainform.maxkeywordsCN.Value || threadscount>0) && mainform.maxkeywordsCN.Value>mainform.keywordLV.Items.Count )
+				while( (i<keywordList.Count && keywordList.Count < mainform.maxkeywordsCN.Value || threadscount>0) && mainform.maxkeywordsCN.Value>mainform.keywordLV.Items.Count )
 				{
 					if(mainform.usethreads==1)
 					{
@@ -125,7 +125,7 @@ namespace MassiveKeywordListBuilder.Calculators
 		}
 		private Thread DoMassKWListThread()
 		{
-			if((decimal)keywordList.Count >  mainform.maxkeywordsCN.Value)
+			if(keywordList.Count >  mainform.maxkeywordsCN.Value)
 			{
 				return null;
 			}
@@ -140,7 +140,7 @@ namespace MassiveKeywordListBuilder.Calculators
 		{
 			// A worker exits when the shared index passes the end of the list, or when the list
 			// reaches the keyword limit, or when its run has ended, also when a new one has begun.
-			while(run == UtilStore.runs && UtilStore.requests >= 0 && (keywordList.Count>threadItemIndex) && (decimal)keywordList.Count < mainform.maxkeywordsCN.Value )
+			while(run == UtilStore.runs && UtilStore.requests >= 0 && (keywordList.Count>threadItemIndex) && keywordList.Count < mainform.maxkeywordsCN.Value )
 			{
 				KNMassKWItem item=null;
 				lock (typeof(KNMassKWListCalculator))
@@ -164,11 +164,11 @@ namespace MassiveKeywordListBuilder.Calculators
 			ArrayList list = new ArrayList();
 			ArrayList newlist = new ArrayList();
 			cntr++;
-			Random r = new Random(Convert.ToInt32((Environment.TickCount+cntr)%Int32.MaxValue));
+			Random r = new Random((Environment.TickCount+cntr)%Int32.MaxValue);
 			// The source is chosen at random for each item: 1 and 2 select the first two searches,
 			// and 0 selects Lycos.
 			long whichsearchengine = r.Next(Convert.ToInt32((DateTime.Now.Ticks)%Int32.MaxValue))%3;
-			if( run != UtilStore.runs || (decimal)keywordList.Count > mainform.maxkeywordsCN.Value)
+			if( run != UtilStore.runs || keywordList.Count > mainform.maxkeywordsCN.Value)
 			{
 				return;
 			}

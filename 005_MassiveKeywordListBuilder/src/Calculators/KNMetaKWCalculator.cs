@@ -27,9 +27,9 @@ namespace MassiveKeywordListBuilder.Calculators
 		public string name = "KNMetaKWCalculator";
 		private KNMassiveKWList mainform  = null;
 		/// <summary>
-		/// Progress is sent through mainform2, which only the four-argument constructor sets.
+		/// Progress is sent through progressform, which only the four-argument constructor sets.
 		/// </summary>
-		private KNMassiveKWList mainform2 = null;
+		private KNMassiveKWList progressform = null;
 		public KNMetaKWCalculator (KNMassiveKWList parentform)
 		{
 			mainform = parentform;
@@ -37,7 +37,7 @@ namespace MassiveKeywordListBuilder.Calculators
 		public KNMetaKWCalculator (KNMassiveKWList parentform, string kw, int minitems, int maxlen)
 		{
 			mainform = parentform;
-			mainform2= parentform;
+			progressform= parentform;
 			keyword  = kw;
 			minkeywords = minitems;
 			maxkeywordlen = maxlen;
@@ -283,7 +283,7 @@ namespace MassiveKeywordListBuilder.Calculators
 				if(newlist.Count>0)
 				{
 					// The reported total is the global found count, not this page's count.
-					mainform2.RecalculateMassKWListCalculatedProgress(newlist, foundKW.Count ,false);
+					progressform.RecalculateMassKWListCalculatedProgress(newlist, foundKW.Count ,false);
 				}
 			}
 		}
