@@ -23,14 +23,14 @@ namespace MassiveKeywordListBuilder.SEngines {
 				// Cuts the page at the "Related Names" block so its entries are not taken as
 				// related searches.
 				if(html.IndexOf("Related Names</td>") >= 0) { html = html.Substring(0, html.IndexOf("Related Names</td>")); }
-				UtilStore otil = new UtilStore();
-				string[] links = otil.SplitByString(html.ToLower(), "<td class=\"p5_0\">");
+				UtilStore util = new UtilStore();
+				string[] links = util.SplitByString(html.ToLower(), "<td class=\"p5_0\">");
 				for(int i = 1; i < links.Length; i++) {
 					// Index 0 is the text before the first marker, so parsing starts at 1; the
 					// keyword parameter is reused as a scratch variable.
-					keyword = otil.GetBetween(links[i], "<a", "</a").Trim();
+					keyword = util.GetBetween(links[i], "<a", "</a").Trim();
 					if(keyword != "") {
-						keyword = otil.StripTags("<a" + keyword).Trim();
+						keyword = util.StripTags("<a" + keyword).Trim();
 						if(keyword != "") {
 							rkws.Add(keyword);
 						}

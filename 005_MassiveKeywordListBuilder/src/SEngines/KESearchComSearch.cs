@@ -23,11 +23,11 @@ namespace MassiveKeywordListBuilder.SEngines {
 			if(html != "") {
 
 				if(html.IndexOf("Narrow Your Search</h2>") >= 0) {
-					UtilStore otil = new UtilStore();
+					UtilStore util = new UtilStore();
 					// After lowercasing, each list item ends with an uppercase " A " marker, which
 					// then serves as the split character.
-					string narrow = otil.GetBetween(html, "Narrow Your Search</h2>", "</ul>").ToLower().Replace("</li>", " A ");
-					narrow = otil.StripTags(narrow);
+					string narrow = util.GetBetween(html, "Narrow Your Search</h2>", "</ul>").ToLower().Replace("</li>", " A ");
+					narrow = util.StripTags(narrow);
 					string[] klist = narrow.Split("A".ToCharArray());
 					// Entries are added untrimmed, and blank ones are kept.
 					rkws.AddRange(klist);
@@ -35,10 +35,10 @@ namespace MassiveKeywordListBuilder.SEngines {
 
 
 				if(html.IndexOf("Expand Your Search</h2>") >= 0) {
-					UtilStore otil = new UtilStore();
-					string narrow = otil.GetBetween(html, "Expand Your Search</h2>", "</ul>").ToLower().Replace("</li>", " A ");
-					narrow = otil.StripTags(narrow);
-					string[] klist = narrow.Split("A".ToCharArray());
+					UtilStore util = new UtilStore();
+					string expand = util.GetBetween(html, "Expand Your Search</h2>", "</ul>").ToLower().Replace("</li>", " A ");
+					expand = util.StripTags(expand);
+					string[] klist = expand.Split("A".ToCharArray());
 					rkws.AddRange(klist);
 				}
 
