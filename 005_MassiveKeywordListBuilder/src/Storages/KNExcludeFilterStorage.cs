@@ -51,24 +51,24 @@ namespace MassiveKeywordListBuilder.Storages {
 		/// deserialized.
 		/// </summary>
 		public KNExcludeFilterStorage Load(string filename) {
-			KNExcludeFilterStorage gpts = null;
-			Stream steram = null;
+			KNExcludeFilterStorage storage = null;
+			Stream stream = null;
 			try {
-				steram = File.Open(filename, FileMode.Open);
+				stream = File.Open(filename, FileMode.Open);
 				BinaryFormatter bf = new BinaryFormatter();
 				// The binder limits deserialization to the storage type, Hashtable, string and the
 				// two array types; any other type aborts the load.
 				bf.Binder = new ExcludeFilterBinder();
-				gpts = (KNExcludeFilterStorage)bf.Deserialize(steram);
+				storage = (KNExcludeFilterStorage)bf.Deserialize(stream);
 			} catch(Exception e) {
 				Logger.Log(e, "91shvcdsfds45");
 				MessageBox.Show(e.Message, KNSetupStorage.PROGRAM_NAME, MessageBoxButtons.OK, MessageBoxIcon.Error);
 			} finally {
-				if(steram != null) {
-					steram.Close();
+				if(stream != null) {
+					stream.Close();
 				}
 			}
-			return gpts;
+			return storage;
 		}
 
 		private sealed class ExcludeFilterBinder : SerializationBinder {
