@@ -135,13 +135,13 @@ namespace MassiveKeywordListBuilder.Calculators
                             // Prefixing the current ticks keeps each download at a new temp path,
                             // so repeated calls do not collide with a file still locked by an
                             // earlier Image.FromFile.
-                            String tempDir = Path.GetTempPath() + DateTime.Now.Ticks + Path.GetFileName(messageImage);
+                            String tempFile = Path.GetTempPath() + DateTime.Now.Ticks + Path.GetFileName(messageImage);
 
-                            store.DownloadHTTPSImageToFile(mainURL + "data/" + messageImage, tempDir);
+                            store.DownloadHTTPSImageToFile(mainURL + "data/" + messageImage, tempFile);
 
                             // Image.FromFile keeps the file open for the image's lifetime, so the
                             // temp file cannot be deleted while it is shown.
-                            mainform.messagePicture.Image = Image.FromFile(tempDir);
+                            mainform.messagePicture.Image = Image.FromFile(tempFile);
 
                             //центрирование
                             int oldHeight = (mainform.messagePicture.Height - mainform.messagePicture.Image.Height) / 2;
@@ -197,14 +197,14 @@ namespace MassiveKeywordListBuilder.Calculators
                         XmlNode docEl = doc.ChildNodes[1];
                         foreach (XmlNode node in docEl.ChildNodes)
                         {
-                            res["apiuse"] = new string(encoding.GetChars(Convert.FromBase64String(node["apiuse"].InnerText))); ;
-                            res["googleuse"] = new string(encoding.GetChars(Convert.FromBase64String(node["googleuse"].InnerText))); ;
-                            res["msnuse"] = new string(encoding.GetChars(Convert.FromBase64String(node["msnuse"].InnerText))); ;
-                            res["yahoouse"] = new string(encoding.GetChars(Convert.FromBase64String(node["yahoouse"].InnerText))); ;
-                            res["maxapiuse"] = new string(encoding.GetChars(Convert.FromBase64String(node["maxapiuse"].InnerText))); ;
-                            res["maxgoogleuse"] = new string(encoding.GetChars(Convert.FromBase64String(node["maxgoogleuse"].InnerText))); ;
-                            res["maxmsnuse"] = new string(encoding.GetChars(Convert.FromBase64String(node["maxmsnuse"].InnerText))); ;
-                            res["maxyahoouse"] = new string(encoding.GetChars(Convert.FromBase64String(node["maxyahoouse"].InnerText))); ;
+                            res["apiuse"] = new string(encoding.GetChars(Convert.FromBase64String(node["apiuse"].InnerText)));
+                            res["googleuse"] = new string(encoding.GetChars(Convert.FromBase64String(node["googleuse"].InnerText)));
+                            res["msnuse"] = new string(encoding.GetChars(Convert.FromBase64String(node["msnuse"].InnerText)));
+                            res["yahoouse"] = new string(encoding.GetChars(Convert.FromBase64String(node["yahoouse"].InnerText)));
+                            res["maxapiuse"] = new string(encoding.GetChars(Convert.FromBase64String(node["maxapiuse"].InnerText)));
+                            res["maxgoogleuse"] = new string(encoding.GetChars(Convert.FromBase64String(node["maxgoogleuse"].InnerText)));
+                            res["maxmsnuse"] = new string(encoding.GetChars(Convert.FromBase64String(node["maxmsnuse"].InnerText)));
+                            res["maxyahoouse"] = new string(encoding.GetChars(Convert.FromBase64String(node["maxyahoouse"].InnerText)));
                         }
                     }
                 }
@@ -250,7 +250,7 @@ namespace MassiveKeywordListBuilder.Calculators
                             mainform.setupstorage.free_adw_login = new string(encoding.GetChars(Convert.FromBase64String(node["login"].InnerText)));
                             mainform.setupstorage.free_adw_pwd = new string(encoding.GetChars(Convert.FromBase64String(node["password"].InnerText)));
                             res = mainform.setupstorage.free_adw_id;
-                            String errormaxtoday = new string(encoding.GetChars(Convert.FromBase64String(node["errortodaymax"].InnerText))); ;
+                            String errormaxtoday = new string(encoding.GetChars(Convert.FromBase64String(node["errortodaymax"].InnerText)));
                         }
                     }
                 }
