@@ -156,14 +156,14 @@ namespace MassiveKeywordListBuilder
 					enc = Encoding.GetEncoding(myResponse.CharacterSet);
 				else
 				{
-					string contentTypeUpper = myResponse.GetResponseHeader("Content-Type");
+					string contentType = myResponse.GetResponseHeader("Content-Type");
 					try
 					{
-						if (contentTypeUpper != null)
+						if (contentType != null)
 						{
-							if (contentTypeUpper.IndexOf("charset=") >= 0)
+							if (contentType.IndexOf("charset=") >= 0)
 							{
-								enc = Encoding.GetEncoding(contentTypeUpper.Substring(contentTypeUpper.IndexOf("charset=") + "charset=".Length));
+								enc = Encoding.GetEncoding(contentType.Substring(contentType.IndexOf("charset=") + "charset=".Length));
 							}
 						}
 					}
