@@ -10,30 +10,30 @@ namespace MSHTML
         /// nothing happens. With a delegate set, the event object is passed through unchanged. Any
         /// exception the delegate throws is not caught here and goes back to the caller.
         /// </summary>
-        public void onstart(IHTMLEventObj a) {
+        public void onstart(IHTMLEventObj pEvtObj) {
             if (m_onstartDelegate == null)
                 return;
-            m_onstartDelegate(a);
+            m_onstartDelegate(pEvtObj);
         }
-        public void onfinish(IHTMLEventObj a) {
+        public void onfinish(IHTMLEventObj pEvtObj) {
             if (m_onfinishDelegate == null)
                 return;
-            m_onfinishDelegate(a);
+            m_onfinishDelegate(pEvtObj);
         }
-        public void onbounce(IHTMLEventObj a) {
+        public void onbounce(IHTMLEventObj pEvtObj) {
             if (m_onbounceDelegate == null)
                 return;
-            m_onbounceDelegate(a);
+            m_onbounceDelegate(pEvtObj);
         }
-        public void onselect(IHTMLEventObj a) {
+        public void onselect(IHTMLEventObj pEvtObj) {
             if (m_onselectDelegate == null)
                 return;
-            m_onselectDelegate(a);
+            m_onselectDelegate(pEvtObj);
         }
-        public void onchange(IHTMLEventObj a) {
+        public void onchange(IHTMLEventObj pEvtObj) {
             if (m_onchangeDelegate == null)
                 return;
-            m_onchangeDelegate(a);
+            m_onchangeDelegate(pEvtObj);
         }
         /// <summary>
         /// Every bool-returning handler follows this pattern: with no delegate set it returns false
@@ -42,272 +42,272 @@ namespace MSHTML
         /// maintainer who wants a different default for unhooked events must change each of these
         /// expressions.
         /// </summary>
-        public bool onmousewheel(IHTMLEventObj a)
-            => m_onmousewheelDelegate != null && m_onmousewheelDelegate(a);
-        public void onresizeend(IHTMLEventObj a) {
+        public bool onmousewheel(IHTMLEventObj pEvtObj)
+            => m_onmousewheelDelegate != null && m_onmousewheelDelegate(pEvtObj);
+        public void onresizeend(IHTMLEventObj pEvtObj) {
             if (m_onresizeendDelegate == null)
                 return;
-            m_onresizeendDelegate(a);
+            m_onresizeendDelegate(pEvtObj);
         }
         /// <summary>
         /// The start of a resize is routed through a bool so its handler's answer reaches the
         /// engine. The matching end event at onresizeend is void, so any result from that handler
         /// cannot be returned.
         /// </summary>
-        public bool onresizestart(IHTMLEventObj a)
-            => m_onresizestartDelegate != null && m_onresizestartDelegate(a);
-        public void onmoveend(IHTMLEventObj a) {
+        public bool onresizestart(IHTMLEventObj pEvtObj)
+            => m_onresizestartDelegate != null && m_onresizestartDelegate(pEvtObj);
+        public void onmoveend(IHTMLEventObj pEvtObj) {
             if (m_onmoveendDelegate == null)
                 return;
-            m_onmoveendDelegate(a);
+            m_onmoveendDelegate(pEvtObj);
         }
         /// <summary>
         /// Move start returns the handler's result, while onmove and onmoveend are void and return
         /// nothing to the engine.
         /// </summary>
-        public bool onmovestart(IHTMLEventObj a)
-            => m_onmovestartDelegate != null && m_onmovestartDelegate(a);
-        public bool oncontrolselect(IHTMLEventObj a)
-            => m_oncontrolselectDelegate != null && m_oncontrolselectDelegate(a);
-        public void onmove(IHTMLEventObj a) {
+        public bool onmovestart(IHTMLEventObj pEvtObj)
+            => m_onmovestartDelegate != null && m_onmovestartDelegate(pEvtObj);
+        public bool oncontrolselect(IHTMLEventObj pEvtObj)
+            => m_oncontrolselectDelegate != null && m_oncontrolselectDelegate(pEvtObj);
+        public void onmove(IHTMLEventObj pEvtObj) {
             if (m_onmoveDelegate == null)
                 return;
-            m_onmoveDelegate(a);
+            m_onmoveDelegate(pEvtObj);
         }
-        public void onfocusout(IHTMLEventObj a) {
+        public void onfocusout(IHTMLEventObj pEvtObj) {
             if (m_onfocusoutDelegate == null)
                 return;
-            m_onfocusoutDelegate(a);
+            m_onfocusoutDelegate(pEvtObj);
         }
-        public void onfocusin(IHTMLEventObj a) {
+        public void onfocusin(IHTMLEventObj pEvtObj) {
             if (m_onfocusinDelegate == null)
                 return;
-            m_onfocusinDelegate(a);
+            m_onfocusinDelegate(pEvtObj);
         }
         /// <summary>
         /// Both before-activate and before-deactivate return the handler's result. The activate and
         /// deactivate events that follow them are void.
         /// </summary>
-        public bool onbeforeactivate(IHTMLEventObj a)
-            => m_onbeforeactivateDelegate != null && m_onbeforeactivateDelegate(a);
-        public bool onbeforedeactivate(IHTMLEventObj a)
-            => m_onbeforedeactivateDelegate != null && m_onbeforedeactivateDelegate(a);
-        public void ondeactivate(IHTMLEventObj a) {
+        public bool onbeforeactivate(IHTMLEventObj pEvtObj)
+            => m_onbeforeactivateDelegate != null && m_onbeforeactivateDelegate(pEvtObj);
+        public bool onbeforedeactivate(IHTMLEventObj pEvtObj)
+            => m_onbeforedeactivateDelegate != null && m_onbeforedeactivateDelegate(pEvtObj);
+        public void ondeactivate(IHTMLEventObj pEvtObj) {
             if (m_ondeactivateDelegate == null)
                 return;
-            m_ondeactivateDelegate(a);
+            m_ondeactivateDelegate(pEvtObj);
         }
-        public void onactivate(IHTMLEventObj a) {
+        public void onactivate(IHTMLEventObj pEvtObj) {
             if (m_onactivateDelegate == null)
                 return;
-            m_onactivateDelegate(a);
+            m_onactivateDelegate(pEvtObj);
         }
-        public void onmouseleave(IHTMLEventObj a) {
+        public void onmouseleave(IHTMLEventObj pEvtObj) {
             if (m_onmouseleaveDelegate == null)
                 return;
-            m_onmouseleaveDelegate(a);
+            m_onmouseleaveDelegate(pEvtObj);
         }
-        public void onmouseenter(IHTMLEventObj a) {
+        public void onmouseenter(IHTMLEventObj pEvtObj) {
             if (m_onmouseenterDelegate == null)
                 return;
-            m_onmouseenterDelegate(a);
+            m_onmouseenterDelegate(pEvtObj);
         }
-        public void onpage(IHTMLEventObj a) {
+        public void onpage(IHTMLEventObj pEvtObj) {
             if (m_onpageDelegate == null)
                 return;
-            m_onpageDelegate(a);
+            m_onpageDelegate(pEvtObj);
         }
-        public void onlayoutcomplete(IHTMLEventObj a) {
+        public void onlayoutcomplete(IHTMLEventObj pEvtObj) {
             if (m_onlayoutcompleteDelegate == null)
                 return;
-            m_onlayoutcompleteDelegate(a);
+            m_onlayoutcompleteDelegate(pEvtObj);
         }
-        public void onreadystatechange(IHTMLEventObj a) {
+        public void onreadystatechange(IHTMLEventObj pEvtObj) {
             if (m_onreadystatechangeDelegate == null)
                 return;
-            m_onreadystatechangeDelegate(a);
+            m_onreadystatechangeDelegate(pEvtObj);
         }
-        public void oncellchange(IHTMLEventObj a) {
+        public void oncellchange(IHTMLEventObj pEvtObj) {
             if (m_oncellchangeDelegate == null)
                 return;
-            m_oncellchangeDelegate(a);
+            m_oncellchangeDelegate(pEvtObj);
         }
-        public void onrowsinserted(IHTMLEventObj a) {
+        public void onrowsinserted(IHTMLEventObj pEvtObj) {
             if (m_onrowsinsertedDelegate == null)
                 return;
-            m_onrowsinsertedDelegate(a);
+            m_onrowsinsertedDelegate(pEvtObj);
         }
-        public void onrowsdelete(IHTMLEventObj a) {
+        public void onrowsdelete(IHTMLEventObj pEvtObj) {
             if (m_onrowsdeleteDelegate == null)
                 return;
-            m_onrowsdeleteDelegate(a);
+            m_onrowsdeleteDelegate(pEvtObj);
         }
         /// <summary>
         /// All the clipboard handlers from here through onbeforecut return bool, both the
         /// before-events and the action events, so each one's delegate result goes back to the
         /// engine.
         /// </summary>
-        public bool oncontextmenu(IHTMLEventObj a)
-            => m_oncontextmenuDelegate != null && m_oncontextmenuDelegate(a);
-        public bool onpaste(IHTMLEventObj a)
-            => m_onpasteDelegate != null && m_onpasteDelegate(a);
-        public bool onbeforepaste(IHTMLEventObj a)
-            => m_onbeforepasteDelegate != null && m_onbeforepasteDelegate(a);
-        public bool oncopy(IHTMLEventObj a)
-            => m_oncopyDelegate != null && m_oncopyDelegate(a);
-        public bool onbeforecopy(IHTMLEventObj a)
-            => m_onbeforecopyDelegate != null && m_onbeforecopyDelegate(a);
-        public bool oncut(IHTMLEventObj a)
-            => m_oncutDelegate != null && m_oncutDelegate(a);
-        public bool onbeforecut(IHTMLEventObj a)
-            => m_onbeforecutDelegate != null && m_onbeforecutDelegate(a);
+        public bool oncontextmenu(IHTMLEventObj pEvtObj)
+            => m_oncontextmenuDelegate != null && m_oncontextmenuDelegate(pEvtObj);
+        public bool onpaste(IHTMLEventObj pEvtObj)
+            => m_onpasteDelegate != null && m_onpasteDelegate(pEvtObj);
+        public bool onbeforepaste(IHTMLEventObj pEvtObj)
+            => m_onbeforepasteDelegate != null && m_onbeforepasteDelegate(pEvtObj);
+        public bool oncopy(IHTMLEventObj pEvtObj)
+            => m_oncopyDelegate != null && m_oncopyDelegate(pEvtObj);
+        public bool onbeforecopy(IHTMLEventObj pEvtObj)
+            => m_onbeforecopyDelegate != null && m_onbeforecopyDelegate(pEvtObj);
+        public bool oncut(IHTMLEventObj pEvtObj)
+            => m_oncutDelegate != null && m_oncutDelegate(pEvtObj);
+        public bool onbeforecut(IHTMLEventObj pEvtObj)
+            => m_onbeforecutDelegate != null && m_onbeforecutDelegate(pEvtObj);
         /// <summary>
         /// Drop, drag-over and drag-enter return bool, but drag-leave and drag-end are void.
         /// Changing a handler between void and bool changes what the engine receives for that
         /// event.
         /// </summary>
-        public bool ondrop(IHTMLEventObj a)
-            => m_ondropDelegate != null && m_ondropDelegate(a);
-        public void ondragleave(IHTMLEventObj a) {
+        public bool ondrop(IHTMLEventObj pEvtObj)
+            => m_ondropDelegate != null && m_ondropDelegate(pEvtObj);
+        public void ondragleave(IHTMLEventObj pEvtObj) {
             if (m_ondragleaveDelegate == null)
                 return;
-            m_ondragleaveDelegate(a);
+            m_ondragleaveDelegate(pEvtObj);
         }
-        public bool ondragover(IHTMLEventObj a)
-            => m_ondragoverDelegate != null && m_ondragoverDelegate(a);
-        public bool ondragenter(IHTMLEventObj a)
-            => m_ondragenterDelegate != null && m_ondragenterDelegate(a);
-        public void ondragend(IHTMLEventObj a) {
+        public bool ondragover(IHTMLEventObj pEvtObj)
+            => m_ondragoverDelegate != null && m_ondragoverDelegate(pEvtObj);
+        public bool ondragenter(IHTMLEventObj pEvtObj)
+            => m_ondragenterDelegate != null && m_ondragenterDelegate(pEvtObj);
+        public void ondragend(IHTMLEventObj pEvtObj) {
             if (m_ondragendDelegate == null)
                 return;
-            m_ondragendDelegate(a);
+            m_ondragendDelegate(pEvtObj);
         }
-        public bool ondrag(IHTMLEventObj a)
-            => m_ondragDelegate != null && m_ondragDelegate(a);
-        public void onresize(IHTMLEventObj a) {
+        public bool ondrag(IHTMLEventObj pEvtObj)
+            => m_ondragDelegate != null && m_ondragDelegate(pEvtObj);
+        public void onresize(IHTMLEventObj pEvtObj) {
             if (m_onresizeDelegate == null)
                 return;
-            m_onresizeDelegate(a);
+            m_onresizeDelegate(pEvtObj);
         }
-        public void onblur(IHTMLEventObj a) {
+        public void onblur(IHTMLEventObj pEvtObj) {
             if (m_onblurDelegate == null)
                 return;
-            m_onblurDelegate(a);
+            m_onblurDelegate(pEvtObj);
         }
-        public void onfocus(IHTMLEventObj a) {
+        public void onfocus(IHTMLEventObj pEvtObj) {
             if (m_onfocusDelegate == null)
                 return;
-            m_onfocusDelegate(a);
+            m_onfocusDelegate(pEvtObj);
         }
-        public void onscroll(IHTMLEventObj a) {
+        public void onscroll(IHTMLEventObj pEvtObj) {
             if (m_onscrollDelegate == null)
                 return;
-            m_onscrollDelegate(a);
+            m_onscrollDelegate(pEvtObj);
         }
-        public void onpropertychange(IHTMLEventObj a) {
+        public void onpropertychange(IHTMLEventObj pEvtObj) {
             if (m_onpropertychangeDelegate == null)
                 return;
-            m_onpropertychangeDelegate(a);
+            m_onpropertychangeDelegate(pEvtObj);
         }
-        public void onlosecapture(IHTMLEventObj a) {
+        public void onlosecapture(IHTMLEventObj pEvtObj) {
             if (m_onlosecaptureDelegate == null)
                 return;
-            m_onlosecaptureDelegate(a);
+            m_onlosecaptureDelegate(pEvtObj);
         }
-        public void ondatasetcomplete(IHTMLEventObj a) {
+        public void ondatasetcomplete(IHTMLEventObj pEvtObj) {
             if (m_ondatasetcompleteDelegate == null)
                 return;
-            m_ondatasetcompleteDelegate(a);
+            m_ondatasetcompleteDelegate(pEvtObj);
         }
-        public void ondataavailable(IHTMLEventObj a) {
+        public void ondataavailable(IHTMLEventObj pEvtObj) {
             if (m_ondataavailableDelegate == null)
                 return;
-            m_ondataavailableDelegate(a);
+            m_ondataavailableDelegate(pEvtObj);
         }
-        public void ondatasetchanged(IHTMLEventObj a) {
+        public void ondatasetchanged(IHTMLEventObj pEvtObj) {
             if (m_ondatasetchangedDelegate == null)
                 return;
-            m_ondatasetchangedDelegate(a);
+            m_ondatasetchangedDelegate(pEvtObj);
         }
-        public void onrowenter(IHTMLEventObj a) {
+        public void onrowenter(IHTMLEventObj pEvtObj) {
             if (m_onrowenterDelegate == null)
                 return;
-            m_onrowenterDelegate(a);
+            m_onrowenterDelegate(pEvtObj);
         }
         /// <summary>
         /// Among the data-binding events, row exit, error update and before update return bool. Row
         /// enter, after update and the dataset events are void.
         /// </summary>
-        public bool onrowexit(IHTMLEventObj a)
-            => m_onrowexitDelegate != null && m_onrowexitDelegate(a);
-        public bool onerrorupdate(IHTMLEventObj a)
-            => m_onerrorupdateDelegate != null && m_onerrorupdateDelegate(a);
-        public void onafterupdate(IHTMLEventObj a) {
+        public bool onrowexit(IHTMLEventObj pEvtObj)
+            => m_onrowexitDelegate != null && m_onrowexitDelegate(pEvtObj);
+        public bool onerrorupdate(IHTMLEventObj pEvtObj)
+            => m_onerrorupdateDelegate != null && m_onerrorupdateDelegate(pEvtObj);
+        public void onafterupdate(IHTMLEventObj pEvtObj) {
             if (m_onafterupdateDelegate == null)
                 return;
-            m_onafterupdateDelegate(a);
+            m_onafterupdateDelegate(pEvtObj);
         }
-        public bool onbeforeupdate(IHTMLEventObj a)
-            => m_onbeforeupdateDelegate != null && m_onbeforeupdateDelegate(a);
-        public bool ondragstart(IHTMLEventObj a)
-            => m_ondragstartDelegate != null && m_ondragstartDelegate(a);
-        public void onfilterchange(IHTMLEventObj a) {
+        public bool onbeforeupdate(IHTMLEventObj pEvtObj)
+            => m_onbeforeupdateDelegate != null && m_onbeforeupdateDelegate(pEvtObj);
+        public bool ondragstart(IHTMLEventObj pEvtObj)
+            => m_ondragstartDelegate != null && m_ondragstartDelegate(pEvtObj);
+        public void onfilterchange(IHTMLEventObj pEvtObj) {
             if (m_onfilterchangeDelegate == null)
                 return;
-            m_onfilterchangeDelegate(a);
+            m_onfilterchangeDelegate(pEvtObj);
         }
-        public bool onselectstart(IHTMLEventObj a)
-            => m_onselectstartDelegate != null && m_onselectstartDelegate(a);
-        public void onmouseup(IHTMLEventObj a) {
+        public bool onselectstart(IHTMLEventObj pEvtObj)
+            => m_onselectstartDelegate != null && m_onselectstartDelegate(pEvtObj);
+        public void onmouseup(IHTMLEventObj pEvtObj) {
             if (m_onmouseupDelegate == null)
                 return;
-            m_onmouseupDelegate(a);
+            m_onmouseupDelegate(pEvtObj);
         }
-        public void onmousedown(IHTMLEventObj a) {
+        public void onmousedown(IHTMLEventObj pEvtObj) {
             if (m_onmousedownDelegate == null)
                 return;
-            m_onmousedownDelegate(a);
+            m_onmousedownDelegate(pEvtObj);
         }
-        public void onmousemove(IHTMLEventObj a) {
+        public void onmousemove(IHTMLEventObj pEvtObj) {
             if (m_onmousemoveDelegate == null)
                 return;
-            m_onmousemoveDelegate(a);
+            m_onmousemoveDelegate(pEvtObj);
         }
-        public void onmouseover(IHTMLEventObj a) {
+        public void onmouseover(IHTMLEventObj pEvtObj) {
             if (m_onmouseoverDelegate == null)
                 return;
-            m_onmouseoverDelegate(a);
+            m_onmouseoverDelegate(pEvtObj);
         }
-        public void onmouseout(IHTMLEventObj a) {
+        public void onmouseout(IHTMLEventObj pEvtObj) {
             if (m_onmouseoutDelegate == null)
                 return;
-            m_onmouseoutDelegate(a);
+            m_onmouseoutDelegate(pEvtObj);
         }
-        public void onkeyup(IHTMLEventObj a) {
+        public void onkeyup(IHTMLEventObj pEvtObj) {
             if (m_onkeyupDelegate == null)
                 return;
-            m_onkeyupDelegate(a);
+            m_onkeyupDelegate(pEvtObj);
         }
-        public void onkeydown(IHTMLEventObj a) {
+        public void onkeydown(IHTMLEventObj pEvtObj) {
             if (m_onkeydownDelegate == null)
                 return;
-            m_onkeydownDelegate(a);
+            m_onkeydownDelegate(pEvtObj);
         }
         /// <summary>
         /// Key press returns the handler's result, while key up and key down are void.
         /// </summary>
-        public bool onkeypress(IHTMLEventObj a)
-            => m_onkeypressDelegate != null && m_onkeypressDelegate(a);
+        public bool onkeypress(IHTMLEventObj pEvtObj)
+            => m_onkeypressDelegate != null && m_onkeypressDelegate(pEvtObj);
         /// <summary>
         /// Click, double-click and help pass the handler's bool back. The mouse up, down, move,
         /// over and out handlers are void.
         /// </summary>
-        public bool ondblclick(IHTMLEventObj a)
-            => m_ondblclickDelegate != null && m_ondblclickDelegate(a);
-        public bool onclick(IHTMLEventObj a)
-            => m_onclickDelegate != null && m_onclickDelegate(a);
-        public bool onhelp(IHTMLEventObj a)
-            => m_onhelpDelegate != null && m_onhelpDelegate(a);
+        public bool ondblclick(IHTMLEventObj pEvtObj)
+            => m_ondblclickDelegate != null && m_ondblclickDelegate(pEvtObj);
+        public bool onclick(IHTMLEventObj pEvtObj)
+            => m_onclickDelegate != null && m_onclickDelegate(pEvtObj);
+        public bool onhelp(IHTMLEventObj pEvtObj)
+            => m_onhelpDelegate != null && m_onhelpDelegate(pEvtObj);
 
         /// <summary>
         /// The constructor is internal, so only code in this assembly can create a sink. It starts
